@@ -1,0 +1,55 @@
+Partial Class frmMT0520_K
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lbl処理区分 As System.Windows.Forms.Label
+    Friend WithEvents pnlKey As System.Windows.Forms.Panel
+    Friend WithEvents lblSDate As System.Windows.Forms.Label
+    Friend WithEvents txtSDate As NnsTextBox.NnsTextBox
+    Friend WithEvents cboTenpo As System.Windows.Forms.ComboBox
+    Friend WithEvents txtTenpo As NnsTextBox.NnsTextBox
+    Friend WithEvents lblTenpoNM As System.Windows.Forms.Label
+    Friend WithEvents lblTenpoCD As System.Windows.Forms.Label
+    Friend WithEvents txtTOKUBAI As NnsTextBox.NnsTextBox
+    Friend WithEvents lbl特売CD As System.Windows.Forms.Label
+    Friend WithEvents txtTOKUBAI_NM As NnsTextBox.NnsTextBox
+    Friend WithEvents cboTOKUBAI As System.Windows.Forms.ComboBox
+    Friend WithEvents mrsMEISAI As GrapeCity.Win.ElTabelle.MultiRowSheet
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents rbn定価 As System.Windows.Forms.RadioButton
+    Friend WithEvents rbn売単価 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txt値引率 As NnsTextBox.NnsTextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents lbl税込売価Title As System.Windows.Forms.Label
+    Friend WithEvents lbl税抜売価Title As System.Windows.Forms.Label
+    Friend WithEvents lbl税抜原価Title As System.Windows.Forms.Label
+    Friend WithEvents pnlHeader As System.Windows.Forms.Panel
+    Friend WithEvents lblMyTenpoCD As System.Windows.Forms.Label
+    Friend WithEvents lblMyTanmatuCD As System.Windows.Forms.Label
+    Friend WithEvents lblMyTantoCD As System.Windows.Forms.Label
+    Friend WithEvents lblMyTanto As System.Windows.Forms.Label
+    Friend WithEvents lblMyTanmatu As System.Windows.Forms.Label
+    Friend WithEvents lblMyTenpo As System.Windows.Forms.Label
+    Friend WithEvents lblDateTime As System.Windows.Forms.Label
+    Friend WithEvents lblVersion As System.Windows.Forms.Label
+    Friend WithEvents lblProgramID As System.Windows.Forms.Label
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cntPanel1 As System.Windows.Forms.Panel
+    Friend WithEvents lbl06 As System.Windows.Forms.Label
+    Friend WithEvents btn06 As System.Windows.Forms.Button
+    Friend WithEvents lbl12 As System.Windows.Forms.Label
+    Friend WithEvents btn12 As System.Windows.Forms.Button
+    Friend WithEvents lblMessage As System.Windows.Forms.Label
+    Friend WithEvents lbl09 As System.Windows.Forms.Label
+    Friend WithEvents lbl07 As System.Windows.Forms.Label
+    Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents lbl11 As System.Windows.Forms.Label
+    Friend WithEvents lbl05 As System.Windows.Forms.Label
+    Friend WithEvents lbl04 As System.Windows.Forms.Label
+    Friend WithEvents lbl03 As System.Windows.Forms.Label
+    Friend WithEvents lbl02 As System.Windows.Forms.Label
+    Friend WithEvents btn11 As System.Windows.Forms.Button
+End Class
