@@ -616,5 +616,196 @@ rbn定価.KeyDown, rbn売単価.KeyDown
 
     End Sub
 
+#Region "選択されたコードを明細に追加表示        DispJanList"
+    ''' <summary>
+    ''' 選択されたコードを明細に追加表示        DispJanList
+    ''' </summary>
+    ''' <remarks>glstJan のコードを既存行の後ろに入力時と同じ商品読込で追加する (最大 gintMAX伝票行 行)。
+    ''' 重複・未登録のコードは glstSameJan に入れて一覧表示し、入りきらないコードは glstJan に残す。</remarks>
+    Private Sub DispJanList()
+        Dim intStart As Integer = Math.Max(mrsMEISAI.MaxMRows - 1, 0)    '既存の明細行数 (最終行は入力行)
+        Dim intRow As Integer = intStart
+        Dim intCnt As Integer = 0                                        '処理したコード数
+        Dim intMax As Integer
+        Dim lngJAN As Long
+        Dim strMsg As String
+        Dim lstJan As New List(Of Long)
+
+        ' フリーなら新規処理として明細入力を開始する
+        If genmMode = 処理Mode.Free Then
+            genmMode = 処理Mode.新規
+            sub処理区分画面設定(genmMode)
+        End If
+        ReShowFuncBtn("35679C")
+        txtTenpo.Enabled = False : cboTenpo.Enabled = False
+        txtTOKUBAI.Enabled = False : cboTOKUBAI.Enabled = False
+
+        ' 既に明細にあるコード
+        For intI As Integer = 0 To intStart - 1
+            lstJan.Add(CLng(Val(CStr(mrsMEISAI(intI, "JAN").Value))))
+        Next
+
+        ' 配列は 明細行 + 入力行 まで確保 (配列は +1)
+        intMax = Math.Min(gintMAX伝票行, intStart + glstJan.Count) + 1
+        If gudtMeisai.Length <= intMax Then
+            ReDim Preserve gudtMeisai(intMax)
+            ReDim Preserve gudtEtc(intMax)
+        End If
+
+        mrsMEISAI.Enabled = False
+        Do While intCnt < glstJan.Count AndAlso intRow < gintMAX伝票行
+            lngJAN = glstJan(intCnt)
+            intCnt += 1
+            If lstJan.Contains(lngJAN) Then
+                strMsg = "既に入力されています"
+            Else
+                ' 入力時と同じ商品読込 (書込む行が必要)
+                gudtMeisai(intRow + 1) = Nothing
+                gudtEtc(intRow + 1) = Nothing
+                mrsMEISAI.MaxMRows = intRow + 1
+                strMsg = fncCell_JAN(intRow, lngJAN)
+            End If
+            If strMsg = "" Then
+                subSet_EtcInfo(intRow + 1)
+                lstJan.Add(lngJAN)
+                intRow += 1
+            Else
+                glstSameJan.Add(New ErrJan With {.Cause = strMsg, .Jan = lngJAN})
+            End If
+        Loop
+        ' 入力行は空にする
+        gudtMeisai(intRow + 1) = Nothing
+        gudtEtc(intRow + 1) = Nothing
+        glstJan.RemoveRange(0, intCnt)
+
+        sub表示MrsGrid(intRow - intStart, intStart)
+
+        ' 入りきらないコードは F12 登録後に次の明細として表示する
+        lblCount.Text = "残り " & glstJan.Count.ToString("#,##0") & " 件"
+        lblCount.Visible = (0 < glstJan.Count)
+        Me.Cursor = Cursors.Default
+
+        If 0 < glstSameJan.Count Then
+            Using frmErr As New frmErrList(Me)
+                frmErr.ShowDialog(Me)
+            End Using
+            glstSameJan.Clear()
+        End If
+        Me.ActiveControl = mrsMEISAI
+
+    End Sub
+#End Region
+
+#Region "商品マスターの情報を明細付加情報にセット        subSet_EtcInfo"
+    ''' <summary>
+    ''' 読込んだ商品 (gobjSYOHN.mudtSYOHN(0)) を gudtEtc(intIdx) にセット
+    ''' </summary>
+    Private Sub subSet_EtcInfo(ByVal intIdx As Integer)
+        Dim udt As clsSYOHN.mclsSYOHN.Data = gobjSYOHN.mudtSYOHN(0)
+
+        gudtEtc(intIdx) = New EtcInfo With {.strJAN_NM = udt.mstrNM, .intBumon = udt.mintBUMON, _
+            .intTax = udt.EffectiveUriTax, .decDKIN_SYOHN = udt.mdecDKIN, .decUKIN_SYOHN = udt.mdecUKIN, _
+            .decDKINS_SYOHN = udt.mdecDKINS, .decUKINS_SYOHN = udt.mdecUKINS, .decTEIKA_SYOHN = udt.mdecTEIKA, _
+            .decUKINS_K2_SYOHN = udt.mdecUKINS_K2}
+
+    End Sub
+#End Region
+
+#Region "登録済の予約を表示        sub表示_1伝票"
+    ''' <summary>
+    ''' 登録済の予約を表示        sub表示_1伝票
+    ''' </summary>
+    ''' <remarks>fncGet_1伝票 で読込んだ明細 (gobjBAIHN.mudtM(1～gintReadMax)) を商品情報付きで表示する</remarks>
+    Private Sub sub表示_1伝票()
+
+        gudtMeisai = New clsBAIHN.mclsBAIHN.Data_M(gintReadMax + 20) {}
+        gudtEtc = New EtcInfo(gintReadMax + 20) {}
+
+        For intI As Integer = 1 To gintReadMax
+            gudtMeisai(intI) = gobjBAIHN.mudtM(intI)
+            ReDim gobjSYOHN.mudtSYOHN(0)
+            With gobjSYOHN.mudtSYOHN(0)
+                .mintKAISYA = gintIni会社
+                .mintTENPO = fncCheck_CInt(txtTenpo.Text)
+                .mlngCD = gudtMeisai(intI).lngJAN
+            End With
+            If gobjSYOHN.fnc商品_get() Then
+                subSet_EtcInfo(intI)
+            Else
+                ' 商品が無い行は税区分を表示しない
+                gudtEtc(intI).strJAN_NM = gstrMsg商品未登録
+                gudtEtc(intI).intTax = -1
+            End If
+        Next
+
+        fncGetDsp_TOKUBAI()
+        sub表示MrsGrid(gintReadMax)
+
+        ' 新規と同じ操作 (F12 で変更を登録)
+        ReShowFuncBtn("35679C")
+        txtTenpo.Enabled = False : cboTenpo.Enabled = False
+        txtTOKUBAI.Enabled = False : cboTOKUBAI.Enabled = False
+
+    End Sub
+#End Region
+
+#Region "予約名称・適用日付の表示        fncGetDsp_TOKUBAI"
+    ''' <summary>
+    ''' 予約名称・適用日付の表示        fncGetDsp_TOKUBAI
+    ''' </summary>
+    ''' <returns>True:登録あり (表示した)　False:登録なし</returns>
+    ''' <remarks>画面の店舗・予約番号の BAINM_K があれば名称と適用日付 (yyyy/MM/dd) を表示する</remarks>
+    Private Function fncGetDsp_TOKUBAI() As Boolean
+        Dim strSQL As String = "select NM, STRDATE from BAINM_K where KAISYA = :KAISYA and TENPO = :TENPO and CD = :CD"
+
+        If gobjCommDB Is Nothing OrElse gobjCommDB.mcnnMate Is Nothing Then Return False
+
+        Try
+            Using cmdTmp As System.Data.OracleClient.OracleCommand = gobjCommDB.mcnnMate.CreateCommand
+                cmdTmp.CommandText = strSQL
+                cmdTmp.Parameters.AddWithValue(":KAISYA", gintIni会社)
+                cmdTmp.Parameters.AddWithValue(":TENPO", fncCheck_CInt(txtTenpo.Text))
+                cmdTmp.Parameters.AddWithValue(":CD", fncCheck_CInt(txtTOKUBAI.Text))
+                Using dtrTmp As System.Data.OracleClient.OracleDataReader = cmdTmp.ExecuteReader()
+                    If dtrTmp.Read() Then
+                        txtTOKUBAI_NM.Text = dtrTmp.Item(0).ToString
+                        txtSDate.Text = Format(CInt(Val(dtrTmp.Item(1).ToString)), "0000/00/00")
+                        Return True
+                    End If
+                End Using
+            End Using
+        Catch ex As Exception
+            gobjCommDB.psbログ出力ERR(Application.ProductName, strSQL, ex)
+        End Try
+
+        Return False
+
+    End Function
+#End Region
+
+#Region "マスター検索        fnc検索ByMasterGet"
+    ''' <summary>
+    ''' マスター検索        fnc検索ByMasterGet
+    ''' </summary>
+    ''' <param name="lngCtrlNo">マスター番号 (3:店舗)</param>
+    ''' <param name="lbl">選択された名称を表示するラベル</param>
+    ''' <returns>選択されたコード　キャンセルは -1</returns>
+    Private Function fnc検索ByMasterGet(ByVal lngCtrlNo As Integer, ByVal lbl As Label) As Long
+
+        With gFrmMs_Get
+            .mintKaisya = gintIni会社
+            .mintMasterNo = lngCtrlNo
+            .mblnOutFlag = False
+            .ShowDialog()
+            If .mblnOutFlag Then
+                lbl.Text = .mstrOutNM
+                Return .mlngOutCD
+            End If
+        End With
+
+        Return -1
+
+    End Function
+#End Region
 
 End Class

@@ -1,0 +1,7 @@
+Module modStart
+
+    Sub Main()
+        Application.Run(New frmMT0520_K())
+    End Sub
+
+End Module
