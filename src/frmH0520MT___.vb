@@ -56,7 +56,9 @@ Public Class frmH0520MT_配信
     Private Sub frmH0520MT_配信_Shown(sender As System.Object, e As System.EventArgs) Handles MyBase.Shown
 
         ' Preselection runs after Load has bound the grid, so the rows exist. Only the first row
-        ' whose code equals mintInTenpo is checked; if none matches, nothing is preselected.
+        ' whose code equals mintInTenpo is checked; if none matches, nothing is preselected. The
+        ' bound store table is shared, so the ticks of an earlier save are cleared first.
+        subProc_全解除()
         sub店舗選択(mintInTenpo)
 
     End Sub

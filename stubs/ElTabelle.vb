@@ -213,7 +213,11 @@ Namespace GrapeCity.Win.ElTabelle
             Sheet.FocusIn()
             If IsHandleCreated Then BeginInvoke(New Action(AddressOf StartEdit))
         End Sub
+        ''' <summary>After ActiveControl = sheet Mono may leave the keys nowhere: take them while the sheet is the active control.</summary>
         Private Sub StartEdit()
+            Dim f = FindForm()
+            If f Is Nothing OrElse Form.ActiveForm IsNot f OrElse f.ActiveControl IsNot Sheet Then Return
+            If Not ContainsFocus Then Focus()
             If Focused AndAlso CurrentCell IsNot Nothing AndAlso Not IsCurrentCellInEditMode AndAlso Not CurrentCell.ReadOnly Then BeginEdit(Sheet.HighlightEditText)
         End Sub
         ''' <summary>Focus leaving the grid is no cell move: the form checks the cell in its Validated handler.</summary>

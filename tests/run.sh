@@ -4,14 +4,14 @@
 set -eu
 cd "$(dirname "$0")/.."
 dotnet build tests/MT0520K.Tests.vbproj -nologo -v q
-Xvfb :91 -screen 0 1280x1024x24 >/dev/null 2>&1 &
+Xvfb :91 -screen 0 1280x1024x24 >/tmp/mt0520k-xvfb.log 2>&1 &
 xvfb=$!
 trap 'kill $xvfb' EXIT
-sleep 1
+for i in $(seq 50); do [ -e /tmp/.X11-unix/X91 ] && break; sleep 0.2; done
 set +e
 DISPLAY=:91 MONO_IOMAP=all mono tests/bin/xunit.console.exe tests/bin/MT0520K.Tests.dll \
   -appdomains denied -noshadow -parallel none | tee /tmp/mt0520k-tests.log
 rc=${PIPESTATUS[0]}
 # A plain closing line: N passed, N failed.
-awk -F'[:,]' '/Total:/ {print $4-$6-$8 " passed, " $6+$8 " failed, " $10 " skipped"}' /tmp/mt0520k-tests.log | tr -s ' ' | sed 's/^ //' | tail -1
+awk -F'[:,]' '/Total:/ {print $2-$4-$6-$8 " passed, " $4+$6 " failed, " $8+0 " skipped"}' /tmp/mt0520k-tests.log | tail -1
 exit $rc
