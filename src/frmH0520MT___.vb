@@ -43,11 +43,11 @@ Public Class frmH0520MT_配信
 
             ' More than 10 rows gets the narrower width (230 instead of 246).
             If 10 < mdtbInTenpo.Rows.Count Then
-                .Columns(2).Width = 230
+                .Columns(1).Width = 230
             Else
-                .Columns(2).Width = 246
+                .Columns(1).Width = 246
             End If
-            .Columns(2).HeaderText = mstr店舗 & "名称*"
+            .Columns(1).HeaderText = mstr店舗 & "名称*"
         End With
 
         Me.Height = 480

@@ -216,7 +216,10 @@ Namespace GrapeCity.Win.ElTabelle
         ''' <summary>After ActiveControl = sheet Mono may leave the keys nowhere: take them while the sheet is the active control.</summary>
         Private Sub StartEdit()
             Dim f = FindForm()
-            If f Is Nothing OrElse Form.ActiveForm IsNot f OrElse f.ActiveControl IsNot Sheet Then Return
+            If f Is Nothing OrElse f.ActiveControl IsNot Sheet Then Return
+            For Each o As Form In Application.OpenForms
+                If o IsNot f AndAlso o.Visible AndAlso (o.Modal OrElse o Is Form.ActiveForm) Then Return
+            Next
             If Not ContainsFocus Then Focus()
             If Focused AndAlso CurrentCell IsNot Nothing AndAlso Not IsCurrentCellInEditMode AndAlso Not CurrentCell.ReadOnly Then BeginEdit(Sheet.HighlightEditText)
         End Sub
@@ -475,6 +478,8 @@ Namespace GrapeCity.Win.ElTabelle
                 Return
             End If
             If r < 0 OrElse r >= g.RowCount Then Return
+            ' The grid itself only validates a cell being edited.
+            If g.CurrentCell IsNot Nothing AndAlso Not g.IsCurrentCellInEditMode AndAlso Not LeaveOk() Then Return
             Try
                 g.CurrentCell = g(c, r)
             Catch ex As InvalidOperationException
@@ -523,8 +528,9 @@ Namespace GrapeCity.Win.ElTabelle
             End Try
         End Sub
 
-        Private Sub g_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles g.CellValidating
-            If quiet OrElse busy > 0 OrElse e.RowIndex < 0 Then Return
+        ''' <summary>Raises LeaveCell (not while the grid is busy or leaving itself); False = the handler keeps the cursor.</summary>
+        Private Function LeaveOk() As Boolean
+            If quiet OrElse busy > 0 Then Return True
             Dim a As New MLeaveCellEventArgs()
             busy += 1
             Try
@@ -532,7 +538,11 @@ Namespace GrapeCity.Win.ElTabelle
             Finally
                 busy -= 1
             End Try
-            e.Cancel = a.Cancel
+            Return Not a.Cancel
+        End Function
+
+        Private Sub g_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles g.CellValidating
+            If e.RowIndex >= 0 Then e.Cancel = Not LeaveOk()
         End Sub
 
         ''' <summary>A value written to the cell being edited wins over the typed text when the edit ends.</summary>

@@ -13,6 +13,7 @@ Friend Module TestSupport
     Private ReadOnly mActions As New Queue(Of Action(Of Form))
     ''' <summary>Texts of the message boxes answered so far.</summary>
     Public ReadOnly Messages As New List(Of String)
+    Private mSeen As Form
     Private WithEvents mTimer As New Timer With {.Interval = 100}
 
     ''' <summary>
@@ -51,6 +52,7 @@ Friend Module TestSupport
             Invoke(mfrmMain, "subInitDB")
         End If
         Messages.Clear()
+        mActions.Clear()
         Return mfrmMain
     End Function
 
@@ -73,13 +75,18 @@ Friend Module TestSupport
     Public Function Press(ByVal result As DialogResult) As Action(Of Form)
         Return Sub(f)
                    Messages.Add(MessageText(f))
-                   f.DialogResult = result
+                   PressLater(f.Controls.OfType(Of Button).First(Function(b) b.Text = result.ToString))
                End Sub
     End Function
 
     Public Function Click(ByVal strButton As String) As Action(Of Form)
-        Return Sub(f) CType(f.Controls.Find(strButton, True)(0), Button).PerformClick()
+        Return Sub(f) PressLater(CType(f.Controls.Find(strButton, True)(0), Button))
     End Function
+
+    ''' <summary>Clicks once the tick has returned, so a message box the click opens is answered too.</summary>
+    Public Sub PressLater(ByVal btn As Button)
+        btn.BeginInvoke(New MethodInvoker(AddressOf btn.PerformClick))
+    End Sub
 
     Private Function MessageText(ByVal f As Form) As String
         Dim fld As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
@@ -91,10 +98,39 @@ Friend Module TestSupport
         For i As Integer = Application.OpenForms.Count - 1 To 0 Step -1
             Dim f As Form = Application.OpenForms(i)
             If f.Modal AndAlso f.Visible Then
-                mActions.Dequeue()(f)
+                ' A window is answered on the tick after it was first seen, once it is laid out.
+                If f Is mSeen Then mActions.Dequeue()(f)
+                mSeen = f
                 Return
             End If
         Next
     End Sub
+
+End Module
+
+''' <summary>Starting a new list as the clerk does: store 1, number 0, a name and an apply date, then codes.</summary>
+Friend Module ListSupport
+
+    Public Function NewList(ByVal ParamArray codes() As Long) As frmMT0520_K
+        Dim f As frmMT0520_K = MainForm()
+        f.txtTenpo.Text = "1"
+        f.txtTOKUBAI.Text = "0"
+        f.txtTOKUBAI_NM.Text = "テスト予約"
+        f.txtSDate.Text = "2027/01/15"
+        glstJan.AddRange(codes)
+        Invoke(f, "DispJanList")
+        Return f
+    End Function
+
+    ''' <summary>Ticks just the given stores in the 配信 dialog and confirms it.</summary>
+    Public Function TickStores(ByVal ParamArray stores() As Integer) As Action(Of Form)
+        Return Sub(dlg)
+                   Dim dgv = CType(dlg.Controls.Find("dgvBody", True)(0), DataGridView)
+                   For Each row As DataGridViewRow In dgv.Rows
+                       row.Cells("SEL").Value = If(Array.IndexOf(stores, CInt(row.Cells("CD").Value)) >= 0, "1", "0")
+                   Next
+                   Click("cmdSelect")(dlg)
+               End Sub
+    End Function
 
 End Module
