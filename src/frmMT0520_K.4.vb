@@ -399,9 +399,6 @@ rbn定価.KeyDown, rbn売単価.KeyDown
         Me.txtTenpo.Text = gdtbTENPO.Rows(Me.cboTenpo.SelectedIndex).Item("CD").ToString()
         Me.lblTenpoNM.Text = gdtbTENPO.Rows(Me.cboTenpo.SelectedIndex).Item("NM").ToString()
 
-        '幅をサイズ縮小
-        Me.cboTenpo.Width = Me.cboTenpo.Width - Me.lblTenpoNM.Width
-
         fncGetDsp_TOKUBAI()
 
 

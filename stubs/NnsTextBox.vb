@@ -1,5 +1,6 @@
 ' Stand-in for the maker's text box: a TextBox carrying the Nns* settings the designers give. It keeps them; the only
-' behaviour is what two names state: NnsSelAll selects the text on entry, NnsNextFocus moves on at Enter. No input checks.
+' behaviour is what two names state: NnsSelAll selects the text on entry, NnsNextFocus moves on at Enter; Tab reaches the
+' KeyDown handlers (the forms act on it there) before it moves on. No input checks.
 Namespace NnsTextBox
     Public Class NnsTextBox
         Inherits TextBox
@@ -37,8 +38,15 @@ Namespace NnsTextBox
             If NnsSelAll Then SelectAll()
         End Sub
 
+        Protected Overrides Function IsInputKey(keyData As Keys) As Boolean
+            Return (keyData And Keys.KeyCode) = Keys.Tab OrElse MyBase.IsInputKey(keyData)
+        End Function
+
         Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
             MyBase.OnKeyDown(e)
+            If e.KeyCode = Keys.Tab AndAlso Focused AndAlso FindForm() IsNot Nothing Then
+                FindForm().SelectNextControl(Me, Not e.Shift, True, True, True)
+            End If
             ' Only when the form's own KeyDown handler has not moved the focus or taken the key.
             If NnsNextFocus AndAlso e.KeyCode = Keys.Enter AndAlso Not e.Handled AndAlso Focused AndAlso FindForm() IsNot Nothing Then
                 e.Handled = True
