@@ -790,9 +790,9 @@ Partial Public Class frmMT0520_K
         Dim stFILE_NAME As String
         stFILE_NAME = gstrAPL_PATH & C_FILE_MyXML
         objXML = New XmlSerializer(GetType(XmlData))
-        oReader = New System.IO.StreamReader(stFILE_NAME, System.Text.Encoding.Default)
 
         Try
+            oReader = New System.IO.StreamReader(stFILE_NAME, System.Text.Encoding.Default)
             mXml画面定義 = objXML.Deserialize(oReader)
             oReader.Close()
 
@@ -801,7 +801,8 @@ Partial Public Class frmMT0520_K
             sub画面項目セット処理()
 
         Catch ex As Exception
-            oReader.Close()
+            ' A missing file fails before the reader exists.
+            oReader?.Close()
 
             strMsg = "運用設定情報の取得エラー" & vbCrLf & _
                     "プログラムを終了します"
