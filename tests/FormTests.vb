@@ -150,4 +150,34 @@ Public Class FormTests
         Assert.Equal({0, 0}, {CInt(g(0, "chkDelete").Value), gudtMeisai(1).intchkDelete})
     End Sub
 
+    <Fact>
+    Public Sub HandyFileDepartmentAndProductPicksAddLines()
+        Dim f As frmMT0520_K = NewList()
+        Dim strHandy As String = IO.Path.Combine(Application.StartupPath, "Handy")
+        IO.Directory.CreateDirectory(strHandy)
+        IO.File.WriteAllText(IO.Path.Combine(strHandy, "HtBaihen.dat"), "1000001012027011549012345001050001" & vbCrLf)
+        Try
+            Invoke(f, "btn05_Click", f, EventArgs.Empty)
+        Finally
+            IO.Directory.Delete(strHandy, True)
+        End Try
+        ' F6: every product of the ticked department 30.
+        Answer(Sub(dlg)
+                   dlg.Controls.OfType(Of DataGridView).First().Rows(2).Cells(0).Value = True
+                   Click("btnOK")(dlg)
+               End Sub)
+        Invoke(f, "btn06_Click", f, EventArgs.Empty)
+        ' F7: two picked products.
+        Answer(Sub(dlg)
+                   Dim grid = dlg.Controls.OfType(Of DataGridView).First()
+                   grid.ClearSelection()
+                   grid.Rows(1).Selected = True
+                   grid.Rows(2).Selected = True
+                   Click("btnOK")(dlg)
+               End Sub)
+        Invoke(f, "btn07_Click", f, EventArgs.Empty)
+        Assert.Equal({"4901234500105", "4901234501003", "4901234501102", "4901234500204", "4901234500303", "0"},
+                     Enumerable.Range(0, f.mrsMEISAI.MaxMRows).Select(Function(i) f.mrsMEISAI(i, "JAN").Text).ToArray)
+    End Sub
+
 End Class
