@@ -755,7 +755,7 @@ rbn定価.KeyDown, rbn売単価.KeyDown
     Private Function fncGetDsp_TOKUBAI() As Boolean
         Dim strSQL As String = "select NM, STRDATE from BAINM_K where KAISYA = :KAISYA and TENPO = :TENPO and CD = :CD"
 
-        If gobjCommDB Is Nothing OrElse gobjCommDB.mcnnMate Is Nothing Then Return False
+        If gobjCommDB Is Nothing Then Return False
 
         Try
             Using cmdTmp As System.Data.OracleClient.OracleCommand = gobjCommDB.mcnnMate.CreateCommand
