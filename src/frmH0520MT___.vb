@@ -256,6 +256,8 @@ Public Class frmH0520MT_配信
 
         Dim intRow As Integer = 0
         lstSelTenpo.Clear()
+        ' The box clicked last is still in edit (F12 leaves the grid focused): commit its tick first.
+        dgvBody.EndEdit()
 
         For intRow = 0 To dgvBody.RowCount - 1
 

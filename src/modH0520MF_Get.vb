@@ -8,7 +8,7 @@ Imports System.Data.OracleClient
 Module modH0520MF_Get
 
     ''' <summary>
-    ''' 店舗一覧 (CD:Integer, NM:String, SEL:String "0"/"1")。SEL は配信店舗設定画面のチェック列に連結される。
+    ''' 店舗一覧 (CD:Integer, NM:String, SEL:Boolean)。SEL は配信店舗設定画面のチェック列に連結される。
     ''' </summary>
     Public gdtbTENPO As DataTable
 
@@ -30,7 +30,7 @@ Module modH0520MF_Get
         gdtbTENPO = New DataTable("TENPO")
         gdtbTENPO.Columns.Add("CD", GetType(Integer))
         gdtbTENPO.Columns.Add("NM", GetType(String))
-        gdtbTENPO.Columns.Add("SEL", GetType(String))
+        gdtbTENPO.Columns.Add("SEL", GetType(Boolean))
 
         Try
             Using cmdTmp As OracleCommand = gobjCommDB.mcnnMate.CreateCommand
@@ -38,8 +38,8 @@ Module modH0520MF_Get
                 cmdTmp.Parameters.AddWithValue(":KAISYA", gintIni会社)
                 Using dtrTmp As OracleDataReader = cmdTmp.ExecuteReader()
                     While dtrTmp.Read()
-                        ' 配信先の選択は未選択 ("0") で始める
-                        gdtbTENPO.Rows.Add(CInt(dtrTmp.Item(0)), dtrTmp.Item(1).ToString, "0")
+                        ' 配信先の選択は未選択 (False) で始める
+                        gdtbTENPO.Rows.Add(CInt(dtrTmp.Item(0)), dtrTmp.Item(1).ToString, False)
                     End While
                 End Using
             End Using

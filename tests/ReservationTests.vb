@@ -12,8 +12,14 @@ Public Class ReservationTests
         Invoke(f, "mrsMEISAI_CellNotify", f.mrsMEISAI, New MCellNotifyEventArgs(11))
         Exec("insert into BAIHN_K (KAISYA, TENPO, CD, JAN) values (1, 1, 4, 1)")
 
-        Answer(TickStores(1, 2), Press(DialogResult.Yes))
+        ' The dialog opens with the current store (row 0) ticked.
+        Dim objTicked As Object = Nothing
+        Answer(Sub(dlg)
+                   objTicked = CType(dlg.Controls.Find("dgvBody", True)(0), DataGridView).Rows(0).Cells("SEL").FormattedValue
+                   TickStores(1, 2)(dlg)
+               End Sub, Press(DialogResult.Yes))
         Invoke(f, "btn12_Click", f, EventArgs.Empty)
+        Assert.Equal(True, objTicked)
 
         Assert.Equal(2L, Exec("select count(*) from BAINM_K where CD = 5 and NM = 'テスト予約' and STRDATE = 20270115"))
         Assert.Equal("1,4901234500105,1,4901234500600,2,4901234500105,2,4901234500600",

@@ -127,7 +127,7 @@ Friend Module ListSupport
         Return Sub(dlg)
                    Dim dgv = CType(dlg.Controls.Find("dgvBody", True)(0), DataGridView)
                    For Each row As DataGridViewRow In dgv.Rows
-                       row.Cells("SEL").Value = If(Array.IndexOf(stores, CInt(row.Cells("CD").Value)) >= 0, "1", "0")
+                       row.Cells("SEL").Value = Array.IndexOf(stores, CInt(row.Cells("CD").Value)) >= 0
                    Next
                    Click("cmdSelect")(dlg)
                End Sub
