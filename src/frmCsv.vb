@@ -1191,7 +1191,7 @@ Public Class frmCsv
                                         Else
                                             strMsg = "書込みに失敗しました。"
                                             strInfo = MakeErrInfoStr(Nothing, intCountM)
-                                            swErr.WriteLine(strInfo)
+                                            swErr.Write(strInfo)
 
                                             intErrCount += intCountM
                                             intCountM = 0
@@ -1284,7 +1284,7 @@ Public Class frmCsv
                                 Else
                                     strMsg = "書込みに失敗しました。"
                                     strInfo = MakeErrInfoStr(Nothing, intCountM)
-                                    swErr.WriteLine(strInfo)
+                                    swErr.Write(strInfo)
 
                                     intErrCount += intCountM
                                 End If

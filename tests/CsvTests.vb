@@ -40,6 +40,17 @@ Public Class CsvTests
         Return frm
     End Function
 
+    ''' <summary>The rows of the report that a button of frmCsv shows in the viewer.</summary>
+    Private Function ReportRows(ByVal frm As frmCsv, ByVal strButton As String) As List(Of String())
+        Dim lstRows As List(Of String()) = Nothing
+        Answer(Sub(v)
+                   lstRows = v.Controls.OfType(Of Viewer).First().Document.Rows
+                   v.Close()
+               End Sub)
+        Invoke(frm, strButton, frm, EventArgs.Empty)
+        Return lstRows
+    End Function
+
     <Fact>
     Public Sub ReadSortsRowsIntoOkAndNgWithTheirCauses()
         Using frm As frmCsv = CsvForm({Head}.Concat(Rows).ToArray)
@@ -100,15 +111,23 @@ Public Class CsvTests
             Assert.Equal("該当のエラー情報はありません。", Messages(0))
 
             Invoke(frm, "btn10_Click", frm, EventArgs.Empty)
-            Dim lstRows As List(Of String()) = Nothing
-            Answer(Sub(v)
-                       lstRows = v.Controls.OfType(Of Viewer).First().Document.Rows
-                       v.Close()
-                   End Sub)
-            Invoke(frm, "btnReportReadErr_Click", frm, EventArgs.Empty)
+            Dim lstRows As List(Of String()) = ReportRows(frm, "btnReportReadErr_Click")
             Assert.Equal(8, lstRows.Count)
             Assert.Equal({"6", "店舗 未登録", "店舗番号", "9", "9", "0", "4901234500105", ""}, lstRows(0))
             Assert.Equal("商品ｺｰﾄﾞ重複", lstRows(7)(1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WriteErrorReportShowsOneRowPerFailedLine()
+        Using frm As frmCsv = CsvForm(Head, "1,5,20270115,4901234500105,牛乳,10,食品,1,216,200,0,0,0,1,162,150",
+                                      "2,5,20270115,4901234500204,食パン,10,食品,1,170,158,0,0,0,1,108,100")
+            Exec("alter table BAIHN_K add check (TENPO <> 2)")
+            Invoke(frm, "btn10_Click", frm, EventArgs.Empty)
+            Answer(Press(DialogResult.Yes), Press(DialogResult.OK))
+            Invoke(frm, "btn12_Click", frm, EventArgs.Empty)
+            Assert.Equal({"1", "1"}, {frm.lblWriteOK_Count.Text, frm.lblWriteNG_Count.Text})
+            Assert.Equal({"3", "書込失敗", "2", "5", "4901234500204", ""}, ReportRows(frm, "btnReportWriteErr_Click").Single())
         End Using
     End Sub
 

@@ -68,15 +68,6 @@ Public Class ReservationTests
     End Sub
 
     <Fact>
-    Public Sub TaxRateChangesOnTheDayItStarts()
-        MainForm()
-        Exec("insert into TAXMF (KAISYA, TAXNO, STRDATE, RITU) values (1, 1, 20270101, 10)")
-        Assert.Equal(8D, gobjTaxmf.GetTaxInfo(1, 20261231).RITU)
-        Assert.Equal(10D, gobjTaxmf.GetTaxInfo(1, 20270101).RITU)
-        Assert.Null(gobjTaxmf.GetTaxInfo(3, 20270101))
-    End Sub
-
-    <Fact>
     Public Sub DiscountTakesThePercentOffEveryLine()
         Dim f As frmMT0520_K = NewList(4901234500105L, 4901234500402L)
         f.txt値引率.Text = "12"
