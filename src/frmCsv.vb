@@ -823,7 +823,7 @@ Public Class frmCsv
 
         Try
             'intSTRDATE
-            intSTRDATE = CInt(strFields(2))
+            intSTRDATE = Tool.TrimCInt(strFields(2), "/: ,")
 
             ' Source positions are 8 → NEW_UKINS, 9 → NEW_UKIN, 11 → NEW_UKINS_K2, 12 →
             ' NEW_UKIN_K2, 14 → NEW_DKINS and 15 → NEW_DKIN. The tax numbers are at 7, 10 and 13.
@@ -835,16 +835,16 @@ Public Class frmCsv
             decAmK1 = strFields(15)
             decAmK2 = strFields(14)
 
-            intTAXNO = CInt(strFields(7))
-            intTAXNO_K1 = CInt(strFields(10))
-            intTAXNO_K2 = CInt(strFields(13))
+            intTAXNO = Tool.TrimCInt(strFields(7), "/: ,")
+            intTAXNO_K1 = Tool.TrimCInt(strFields(10), "/: ,")
+            intTAXNO_K2 = Tool.TrimCInt(strFields(13), "/: ,")
 
             drwNew.Item("LINE") = intLine
 
-            drwNew.Item("TENPO") = CInt(strFields(0))
-            drwNew.Item("CD") = CInt(strFields(1))
+            drwNew.Item("TENPO") = Tool.TrimCInt(strFields(0), "/: ,")
+            drwNew.Item("CD") = Tool.TrimCInt(strFields(1), "/: ,")
             drwNew.Item("S_DATE") = intSTRDATE
-            drwNew.Item("JAN") = CLng(strFields(3))
+            drwNew.Item("JAN") = Tool.TrimCLng(strFields(3), "/: ,")
             drwNew.Item("JAN_NM") = "" & strFields(4)
             drwNew.Item("BUMON") = "" & strFields(5)
             drwNew.Item("BUMON_NM") = "" & strFields(6)
@@ -1277,7 +1277,7 @@ Public Class frmCsv
                             Loop
 
                             '残り保存
-                            If intCountM > 0 Then
+                            If intCountM > 0 AndAlso Not gblnCancel Then
                                 If Insert(intCountM) = 1 Then
                                     intOKCount += intCountM
                                     lstWriteOK_TenpoCD.Add(strTenpoCD_Old)

@@ -67,6 +67,11 @@ Public Class CsvTests
                          File.ReadAllLines(frm.lblCheckOK_File.Text).Select(Function(l) String.Join(",", l.Split(","c).Take(5))))
             Assert.Equal("2,1,0,20270115,4901234500105,牛乳,10,食品,1,216,200,0,0,0,1,162,150",
                          File.ReadAllLines(frm.lblCheckOK_File.Text)(1))
+
+            ' A date written with slashes is read as the check reads it.
+            File.WriteAllLines(frm.lblFileName.Text, {Head, Rows(0).Replace("20270115", "2027/01/15")})
+            Invoke(frm, "btn10_Click", frm, EventArgs.Empty)
+            Assert.Equal({"1", "0"}, {frm.lblCheckOK_Count.Text, frm.lblCheckNG_Count.Text})
         End Using
     End Sub
 
@@ -100,6 +105,25 @@ Public Class CsvTests
             Assert.Equal("1,4,4901234500303;1,5,4901234500105;1,5,4901234500204;2,1,4901234500105",
                          Exec("select string_agg(TENPO || ',' || CD || ',' || JAN, ';' order by TENPO, CD, JAN) from BAIHN_K"))
             Assert.Equal(216D, Exec("select UKINS from BAIHN_K where TENPO = 1 and CD = 5 and JAN = 4901234500105"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CancelDuringWriteLeavesThePendingLinesUnwritten()
+        ' 500 lines for store 1 with CD 0 form one pending batch; the loop lets the screen in at line 500, where F3 cancels.
+        Using frm As frmCsv = CsvForm({Head}.Concat(Enumerable.Range(1, 500).Select(Function(i) $"1,0,20270115,{4902000000000L + i},x,10,食品,1,0,200,0,0,0,1,0,150")).ToArray)
+            Exec("insert into SYOHN (KAISYA, TENPO, CD, NM, BUMON, URITAX, SIRTAX, DELDATE) select 1, 1, 4902000000000 + g, 'x', 10, 0, 0, 0 from generate_series(1, 500) g")
+            Invoke(frm, "btn10_Click", frm, EventArgs.Empty)
+            Try
+                gblnIni実行chk = False
+                frm.BeginInvoke(New MethodInvoker(Sub() Invoke(frm, "btn03_Click", frm, EventArgs.Empty)))
+                Answer(Press(DialogResult.OK))
+                Invoke(frm, "btn12_Click", frm, EventArgs.Empty)
+            Finally
+                gblnIni実行chk = True
+            End Try
+            Assert.StartsWith("ユーザーにより中止されました。", Messages(0))
+            Assert.Equal(0L, Exec("select count(*) from BAIHN_K"))
         End Using
     End Sub
 
