@@ -494,6 +494,7 @@ Partial Public Class frmMT0520_K
                 intTenpo = fncCheck_CInt(txtTenpo.Text)
                 i = GetMaxCD(intTenpo)
                 If i < 0 Then
+                    btn12.Enabled = True
                     Exit Sub
                 Else
                     txtTOKUBAI.Text = (i + 1).ToString

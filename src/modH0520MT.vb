@@ -650,6 +650,7 @@ Module modH0520MT
         ' A -1 from a failed query passes through unchanged.
         If rtn >= 999 Then
             strErrMsg = "予約番号の自動取得値が最大値(999)に達しています"
+            Call MessageBox.Show(strErrMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             rtn = -1
         End If
 

@@ -7,6 +7,7 @@ Public Class DatabaseTests
         Assert.Equal(0, GetMaxCD(1))
         Exec("insert into BAIHN_K (KAISYA, TENPO, CD, JAN) values (1, 1, 5, 1), (1, 1, 12, 1), (1, 2, 999, 1)")
         Assert.Equal(12, GetMaxCD(1))
+        Answer(Press(DialogResult.OK))
         Assert.Equal(-1, GetMaxCD(2))
     End Sub
 

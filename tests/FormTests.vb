@@ -80,6 +80,15 @@ Public Class FormTests
             Assert.Equal({"4901234500303", "0"}, {f.mrsMEISAI(0, "JAN").Text, f.mrsMEISAI(1, "JAN").Text})
             Assert.Empty(glstJan)
             Assert.False(f.lblCount.Visible)
+
+            ' With 999 taken there is no next number for the overflow: the list stays empty and F12 usable.
+            Exec("insert into BAIHN_K (KAISYA, TENPO, CD, JAN) values (1, 1, 999, 1)")
+            glstJan.AddRange({4901234500402L, 4901234500600L})
+            Invoke(f, "DispJanList")
+            Answer(TickStores(1), Press(DialogResult.Yes), Press(DialogResult.OK), Press(DialogResult.OK))
+            Invoke(f, "btn12_Click", f, EventArgs.Empty)
+            Assert.Equal(1, f.mrsMEISAI.MaxMRows)
+            Assert.True(f.btn12.Enabled)
         Finally
             gintMAX伝票行 = 1000
             glstJan.Clear()
