@@ -296,10 +296,12 @@ Partial Public Class frmMT0520_K
         ' Runs over every row except the last MultiRow row. gudtEtc is indexed one higher than the
         ' sheet row.
         For intI = 0 To mrsMEISAI.MaxMRows - 2
-            ' Tax flag 1 takes the price from UKINS and anything else from UKIN, and the matching
-            ' Cell_UKINS or Cell_UKIN call receives the new price. The 定価/売単価 choice only changes
-            ' the confirmation text.
-            If gudtEtc(intI + 1).intTax = 1 Then
+            ' 定価 takes the price from TEIKA. Otherwise tax flag 1 takes it from UKINS and anything
+            ' else from UKIN. The new price goes to Cell_UKINS for tax flag 1 and to Cell_UKIN
+            ' otherwise.
+            If rbn定価.Checked Then
+                decZeikomi = mrsMEISAI(intI, "TEIKA").Value
+            ElseIf gudtEtc(intI + 1).intTax = 1 Then
                 decZeikomi = mrsMEISAI(intI, "UKINS").Value
             Else
                 decZeikomi = mrsMEISAI(intI, "UKIN").Value
@@ -596,6 +598,7 @@ Partial Public Class frmMT0520_K
             End Using
         Catch oExcept As Exception
             strMsg = "エラーが発生しました。" & vbCrLf & oExcept.Message
+            MessageBox.Show(strMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
     End Sub

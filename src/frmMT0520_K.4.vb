@@ -546,8 +546,10 @@ rbn定価.KeyDown, rbn売単価.KeyDown
                                 ' cursor then moves on to the new cost price.
                                 mrsMEISAI.ActiveCell.Text = frmH.mudtOutSYOHN(0).lngCD.ToString()
                                 mrsMEISAI.ActiveCellKey = "NEW_DKIN"
+                                .Dispose()
                                 Return 0
                             End If
+                            .Dispose()
                         End With
 
                 End Select

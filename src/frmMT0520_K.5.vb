@@ -366,7 +366,7 @@ Partial Public Class frmMT0520_K
                             .decUKINS_K2 = gobj共通TAX.GetPriceWithTax(.decUKIN_K2, udtTAXMF.RITU, 0, gint端数処理) '2021.6.7 Mod
                         Else
                             'UPGRADE_WARNING: オブジェクト gudtMeisai((intBaseMRow)).intTAXNO の既定プロパティを解決できませんでした。詳しくは 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm' をクリックしてください。
-                            Cell_UKIN_K2 = "売価の税マスター情報なし TaxNo=" & gudtMeisai(intBaseMRow).intTAXNO
+                            Cell_UKIN_K2 = "売価の税マスター情報なし TaxNo2=" & gudtMeisai(intBaseMRow).intTAXNO2
                             Exit Function
                         End If
                     'UPGRADE_WARNING: オブジェクト gudtEtc((intBaseMRow)).intTax の既定プロパティを解決できませんでした。詳しくは 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm' をクリックしてください。
@@ -469,6 +469,9 @@ Partial Public Class frmMT0520_K
             .decDKIN = udtSYOHN.mdecDKIN
             .decDKINS = udtSYOHN.mdecDKINS
             .decUKIN = udtSYOHN.mdecUKIN
+            ' The K2 prices of the row's previous product are not carried over to this one.
+            .decUKIN_K2 = 0
+            .decUKINS_K2 = 0
             '2021.6.7 Add
             .intTAXNO = udtSYOHN.EffectiveTaxNo1
             .intTAXNO2 = udtSYOHN.EffectiveTaxNo2

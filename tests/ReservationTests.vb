@@ -12,11 +12,15 @@ Public Class ReservationTests
         Invoke(f, "mrsMEISAI_CellNotify", f.mrsMEISAI, New MCellNotifyEventArgs(11))
         Exec("insert into BAIHN_K (KAISYA, TENPO, CD, JAN) values (1, 1, 4, 1)")
 
-        ' The dialog opens with the current store (row 0) ticked.
+        ' The dialog opens with the current store (row 0) ticked; store 2's box, clicked last, is still in edit.
         Dim objTicked As Object = Nothing
         Answer(Sub(dlg)
-                   objTicked = CType(dlg.Controls.Find("dgvBody", True)(0), DataGridView).Rows(0).Cells("SEL").FormattedValue
-                   TickStores(1, 2)(dlg)
+                   Dim dgv = CType(dlg.Controls.Find("dgvBody", True)(0), DataGridView)
+                   objTicked = dgv.Rows(0).Cells("SEL").FormattedValue
+                   dgv.CurrentCell = dgv.Rows(1).Cells("SEL")
+                   dgv.BeginEdit(False)
+                   CType(dgv.CurrentCell, IDataGridViewEditingCell).EditingCellFormattedValue = True
+                   Click("cmdSelect")(dlg)
                End Sub, Press(DialogResult.Yes))
         Invoke(f, "btn12_Click", f, EventArgs.Empty)
         Assert.Equal(True, objTicked)
@@ -62,6 +66,10 @@ Public Class ReservationTests
             Assert.Equal(500D, gudtMeisai(2).decUKIN)
             gudtMeisai(1).intTAXNO = 5
             Assert.Equal("売価の税マスター情報なし TaxNo=5", Invoke(f, "Cell_UKIN", 0, 100D))
+
+            ' Another product on the first line starts its second price from its own price, not 牛乳's 198.
+            Assert.Equal("", Invoke(f, "fncCell_JAN", 0, 4901234500204L))
+            Assert.Equal(158D, gudtMeisai(1).decUKIN_K2)
         Finally
             gint端数処理 = 0
         End Try
@@ -77,6 +85,17 @@ Public Class ReservationTests
         Assert.Equal(175D, gudtMeisai(1).decUKIN)
         Assert.Equal(93D, gudtMeisai(2).decUKINS)
         Assert.Equal("175", f.mrsMEISAI(0, "NEW_UKIN").Text)
+
+        ' From the list price: 238 - 28 (28.56 cut) = 210; 150 - 18 = 132.
+        f.rbn定価.Checked = True
+        Try
+            Answer(Press(DialogResult.Yes))
+            Invoke(f, "btn09_Click", f, EventArgs.Empty)
+            Assert.StartsWith("全ての新売価を [ 定価 ] の", Messages.Last)
+            Assert.Equal({210D, 132D}, {gudtMeisai(1).decUKIN, gudtMeisai(2).decUKINS})
+        Finally
+            f.rbn売単価.Checked = True
+        End Try
     End Sub
 
 End Class
