@@ -32,13 +32,13 @@ Public Class frmCsv
         ReShowFuncBtn("13B")
     End Sub
 
-    Private Sub frmH0391QF_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub frmCsv_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         lblMessage.Text = " F11.CSV指定で ＣＳＶファイルを指定して下さい"
         Me.lblMessage.Refresh()
 
     End Sub
 
-    Private Sub frmH0391QF_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmCsv_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
     End Sub
 
     Private Sub frmCsv_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown

@@ -52,7 +52,7 @@ Partial Public Class frmMT0520_K
     End Sub
 
 #Disable Warning IDE1006 ' 命名スタイル
-    Private Sub frmH0520MT_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmMT0520_K_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 #Enable Warning IDE1006 ' 命名スタイル
 
         genmMode = 処理Mode.新規
@@ -91,7 +91,7 @@ Partial Public Class frmMT0520_K
     End Sub
 
 #Disable Warning IDE1006 ' 命名スタイル
-    Private Sub frmH0520MT_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
+    Private Sub frmMT0520_K_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
 #Enable Warning IDE1006 ' 命名スタイル
 
         ' The form is painted and the key fields reset before the blocking database load;
@@ -113,7 +113,7 @@ Partial Public Class frmMT0520_K
     End Sub
 
 #Disable Warning IDE1006 ' 命名スタイル
-    Private Sub frmH0520MT_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub frmMT0520_K_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
 #Enable Warning IDE1006 ' 命名スタイル
 
         ' These values are copied into Xml初期設定 before psb共通終了 runs, and the connection is closed
@@ -173,7 +173,7 @@ Partial Public Class frmMT0520_K
 #Region "イベント関連"
 
 #Disable Warning IDE1006 ' 命名スタイル
-    Private Sub frmH0520MT_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmMT0520_K_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
 #Enable Warning IDE1006 ' 命名スタイル
 
         Select Case e.KeyCode

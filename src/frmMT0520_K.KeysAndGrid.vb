@@ -431,7 +431,7 @@ rbn定価.KeyDown, rbn売単価.KeyDown
 
     End Sub
 
-    Private Sub txtDate_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblSDate.Click, txtSDate.DoubleClick
+    Private Sub txtSDate_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblSDate.Click, txtSDate.DoubleClick
         subShowCalendar(Me.txtSDate, Me)
     End Sub
 

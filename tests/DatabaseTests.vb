@@ -53,7 +53,7 @@ Public Class DatabaseTests
         gintIni担当Level = 3
         gstrIniCSV_WRITE_PATHLast = "CSV_LAST"
         Try
-            Invoke(f, "frmH0520MT_FormClosed", f, New FormClosedEventArgs(CloseReason.UserClosing))
+            Invoke(f, "frmMT0520_K_FormClosed", f, New FormClosedEventArgs(CloseReason.UserClosing))
             gobjCommDB = New clsCommDB.mclsCommDB
             glngIni担当者 = 0 : gintIni担当Level = 0 : gstrIniCSV_WRITE_PATHLast = ""
             Assert.True(fncStartMain())
