@@ -807,16 +807,16 @@ Public Class frmCsv
     ''' </summary>
     Private Function AddOkFileTable(ByVal strFields() As String, ByVal intLine As Integer, intURITAX As Integer, intSIRTAX As Integer) As Boolean
         Dim drwNew As DataRow
-        Dim decAm1 As Decimal
-        Dim decAmK1 As Decimal
-        Dim decAm2 As Decimal
-        Dim decAmK2 As Decimal
-        Dim decAmK1X As Decimal
-        Dim decAmK2X As Decimal
+        Dim decUKIN As Decimal
+        Dim decDKIN As Decimal
+        Dim decUKIN_K2 As Decimal
+        Dim decDKINS As Decimal
+        Dim decUKINS As Decimal
+        Dim decUKINS_K2 As Decimal
         Dim intSTRDATE As Integer
         Dim intTAXNO As Integer
-        Dim intTAXNO_K1 As Integer
-        Dim intTAXNO_K2 As Integer
+        Dim intTAXNO2 As Integer
+        Dim intTAXNO_D As Integer
         Dim taxInfo As clsTAXMF.TaxInfo
 
         drwNew = mdtbOkFile.NewRow
@@ -827,17 +827,17 @@ Public Class frmCsv
 
             ' Source positions are 8 → NEW_UKINS, 9 → NEW_UKIN, 11 → NEW_UKINS_K2, 12 →
             ' NEW_UKIN_K2, 14 → NEW_DKINS and 15 → NEW_DKIN. The tax numbers are at 7, 10 and 13.
-            decAm1 = strFields(9)
-            decAmK1X = strFields(8)
-            decAm2 = strFields(12)
-            decAmK2X = strFields(11)
+            decUKIN = strFields(9)
+            decUKINS = strFields(8)
+            decUKIN_K2 = strFields(12)
+            decUKINS_K2 = strFields(11)
 
-            decAmK1 = strFields(15)
-            decAmK2 = strFields(14)
+            decDKIN = strFields(15)
+            decDKINS = strFields(14)
 
             intTAXNO = Tool.TrimCInt(strFields(7), "/: ,")
-            intTAXNO_K1 = Tool.TrimCInt(strFields(10), "/: ,")
-            intTAXNO_K2 = Tool.TrimCInt(strFields(13), "/: ,")
+            intTAXNO2 = Tool.TrimCInt(strFields(10), "/: ,")
+            intTAXNO_D = Tool.TrimCInt(strFields(13), "/: ,")
 
             drwNew.Item("LINE") = intLine
 
@@ -850,38 +850,38 @@ Public Class frmCsv
             drwNew.Item("BUMON_NM") = "" & strFields(6)
 
             drwNew.Item("TAXNO") = intTAXNO
-            drwNew.Item("NEW_UKIN") = decAm1
-            drwNew.Item("NEW_UKINS") = decAmK1X
-            drwNew.Item("TAXNO2") = intTAXNO_K1
-            drwNew.Item("NEW_UKIN_K2") = decAm2
-            drwNew.Item("NEW_UKINS_K2") = decAmK2X
+            drwNew.Item("NEW_UKIN") = decUKIN
+            drwNew.Item("NEW_UKINS") = decUKINS
+            drwNew.Item("TAXNO2") = intTAXNO2
+            drwNew.Item("NEW_UKIN_K2") = decUKIN_K2
+            drwNew.Item("NEW_UKINS_K2") = decUKINS_K2
 
-            drwNew.Item("TAXNO_D") = intTAXNO_K2
-            drwNew.Item("NEW_DKIN") = decAmK1
-            drwNew.Item("NEW_DKINS") = decAmK2
+            drwNew.Item("TAXNO_D") = intTAXNO_D
+            drwNew.Item("NEW_DKIN") = decDKIN
+            drwNew.Item("NEW_DKINS") = decDKINS
 
             ' A missing value is derived only when exactly one price of the pair is 0; if both are
             ' zero or both are set, they are stored as given. With a tax type of 2 the amount is
             ' copied unchanged. Otherwise the rate of the pair's tax number on the start date is
             ' applied with rounding mode gint端数処理. If the tax master has no entry for that date,
             ' the missing value stays 0.
-            If decAmK1X = 0 AndAlso decAm1 <> 0 Then
+            If decUKINS = 0 AndAlso decUKIN <> 0 Then
                 If intURITAX = 2 Then
-                    drwNew.Item("NEW_UKINS") = decAm1
+                    drwNew.Item("NEW_UKINS") = decUKIN
                 Else
                     taxInfo = gobjTaxmf.GetTaxInfo(intTAXNO, intSTRDATE)
                     If Not taxInfo Is Nothing Then
-                        drwNew.Item("NEW_UKINS") = gobj共通TAX.GetPriceWithTax(decAm1, taxInfo.RITU, 0,
+                        drwNew.Item("NEW_UKINS") = gobj共通TAX.GetPriceWithTax(decUKIN, taxInfo.RITU, 0,
                                                                      gint端数処理)
                     End If
                 End If
-            ElseIf decAmK1X <> 0 AndAlso decAm1 = 0 Then
+            ElseIf decUKINS <> 0 AndAlso decUKIN = 0 Then
                 If intURITAX = 2 Then
-                    drwNew.Item("NEW_UKIN") = decAmK1X
+                    drwNew.Item("NEW_UKIN") = decUKINS
                 Else
                     taxInfo = gobjTaxmf.GetTaxInfo(intTAXNO, intSTRDATE)
                     If Not taxInfo Is Nothing Then
-                        drwNew.Item("NEW_UKIN") = gobj共通TAX.GetPriceWithoutTax(decAmK1X, taxInfo.RITU, 0,
+                        drwNew.Item("NEW_UKIN") = gobj共通TAX.GetPriceWithoutTax(decUKINS, taxInfo.RITU, 0,
                                                                      gint端数処理)
                     End If
                 End If
@@ -889,23 +889,23 @@ Public Class frmCsv
 
             ' This pair uses TAXNO2 (field 10). Check_Value accepts TAXNO2 = 0 only when both
             ' amounts are 0, so neither branch runs with tax number 0.
-            If decAmK2X = 0 AndAlso decAm2 <> 0 Then
+            If decUKINS_K2 = 0 AndAlso decUKIN_K2 <> 0 Then
                 If intURITAX = 2 Then
-                    drwNew.Item("NEW_UKINS_K2") = decAm2
+                    drwNew.Item("NEW_UKINS_K2") = decUKIN_K2
                 Else
-                    taxInfo = gobjTaxmf.GetTaxInfo(intTAXNO_K1, intSTRDATE)
+                    taxInfo = gobjTaxmf.GetTaxInfo(intTAXNO2, intSTRDATE)
                     If Not taxInfo Is Nothing Then
-                        drwNew.Item("NEW_UKINS_K2") = gobj共通TAX.GetPriceWithTax(decAm2, taxInfo.RITU, 0,
+                        drwNew.Item("NEW_UKINS_K2") = gobj共通TAX.GetPriceWithTax(decUKIN_K2, taxInfo.RITU, 0,
                                                                      gint端数処理)
                     End If
                 End If
-            ElseIf decAmK2X <> 0 AndAlso decAm2 = 0 Then
+            ElseIf decUKINS_K2 <> 0 AndAlso decUKIN_K2 = 0 Then
                 If intURITAX = 2 Then
-                    drwNew.Item("NEW_UKIN_K2") = decAmK2X
+                    drwNew.Item("NEW_UKIN_K2") = decUKINS_K2
                 Else
-                    taxInfo = gobjTaxmf.GetTaxInfo(intTAXNO_K1, intSTRDATE)
+                    taxInfo = gobjTaxmf.GetTaxInfo(intTAXNO2, intSTRDATE)
                     If Not taxInfo Is Nothing Then
-                        drwNew.Item("NEW_UKIN_K2") = gobj共通TAX.GetPriceWithoutTax(decAmK2X, taxInfo.RITU, 0,
+                        drwNew.Item("NEW_UKIN_K2") = gobj共通TAX.GetPriceWithoutTax(decUKINS_K2, taxInfo.RITU, 0,
                                                                      gint端数処理)
                     End If
                 End If
@@ -914,23 +914,23 @@ Public Class frmCsv
 
             ' This pair uses the cost tax type intSIRTAX and TAXNO_D (field 13), not intURITAX and
             ' TAXNO.
-            If decAmK2 = 0 AndAlso decAmK1 <> 0 Then
+            If decDKINS = 0 AndAlso decDKIN <> 0 Then
                 If intSIRTAX = 2 Then
-                    drwNew.Item("NEW_DKINS") = decAmK1
+                    drwNew.Item("NEW_DKINS") = decDKIN
                 Else
-                    taxInfo = gobjTaxmf.GetTaxInfo(intTAXNO_K2, intSTRDATE)
+                    taxInfo = gobjTaxmf.GetTaxInfo(intTAXNO_D, intSTRDATE)
                     If Not taxInfo Is Nothing Then
-                        drwNew.Item("NEW_DKINS") = gobj共通TAX.GetPriceWithTax(decAmK1, taxInfo.RITU, 0,
+                        drwNew.Item("NEW_DKINS") = gobj共通TAX.GetPriceWithTax(decDKIN, taxInfo.RITU, 0,
                                                                      gint端数処理)
                     End If
                 End If
-            ElseIf decAmK2 <> 0 AndAlso decAmK1 = 0 Then
+            ElseIf decDKINS <> 0 AndAlso decDKIN = 0 Then
                 If intSIRTAX = 2 Then
-                    drwNew.Item("NEW_DKIN") = decAmK2
+                    drwNew.Item("NEW_DKIN") = decDKINS
                 Else
-                    taxInfo = gobjTaxmf.GetTaxInfo(intTAXNO_K2, intSTRDATE)
+                    taxInfo = gobjTaxmf.GetTaxInfo(intTAXNO_D, intSTRDATE)
                     If Not taxInfo Is Nothing Then
-                        drwNew.Item("NEW_DKIN") = gobj共通TAX.GetPriceWithoutTax(decAmK2, taxInfo.RITU, 0,
+                        drwNew.Item("NEW_DKIN") = gobj共通TAX.GetPriceWithoutTax(decDKINS, taxInfo.RITU, 0,
                                                                      gint端数処理)
                     End If
                 End If
@@ -1111,9 +1111,8 @@ Public Class frmCsv
         Dim intErrCount As Integer
         Dim intLineCount As Integer
 
-        ' Despite the variable name, this is the write-NG file; overflow rows are copied into it
-        ' as read.
-        Dim strOKFile As String = lblWriteNG_File.Text
+        ' Overflow rows are copied into the write-NG file as read.
+        Dim strNGFile As String = lblWriteNG_File.Text
         Dim strOutFile2 As String = lblWriteNG_File.Text & ".Info"
         Dim strInfo As String
         Dim strData As String = ""
@@ -1132,8 +1131,8 @@ Public Class frmCsv
 
             ' Both writers below append, so files left by an earlier run with the same name are
             ' removed first.
-            If System.IO.File.Exists(strOKFile) Then
-                System.IO.File.Delete(strOKFile)
+            If System.IO.File.Exists(strNGFile) Then
+                System.IO.File.Delete(strNGFile)
             End If
 
             If System.IO.File.Exists(strOutFile2) Then
@@ -1146,7 +1145,7 @@ Public Class frmCsv
             Using fs As IO.Stream = IO.File.Open(strFileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.None)
                 Using sr As New System.IO.StreamReader(fs, System.Text.Encoding.Default)
 
-                    Using swOK As New System.IO.StreamWriter(strOKFile, True, System.Text.Encoding.Default)
+                    Using swNG As New System.IO.StreamWriter(strNGFile, True, System.Text.Encoding.Default)
                         Using swErr As New System.IO.StreamWriter(strOutFile2, True, System.Text.Encoding.Default)
 
                             Do While sr.EndOfStream = False
@@ -1213,7 +1212,7 @@ Public Class frmCsv
                                 ' of 100, 100 and 50 under three new CDs.
                                 If intCD > 0 AndAlso lstWriteOK_TenpoCD.Contains(strTenpoCD) Then
 
-                                    swOK.WriteLine(strData)
+                                    swNG.WriteLine(strData)
 
                                     strInfo = MakeErrInfoStr(strFields, -1)    ' 店舗ｺｰﾄﾞがMAXの為
                                     swErr.WriteLine(strInfo)

@@ -468,7 +468,7 @@ Partial Public Class frmMT0520_K
 #Enable Warning IDE1006 ' 命名スタイル
         Dim blnFlag As Boolean
         Dim strMsg As String
-        Dim i As Integer
+        Dim intTOKUBAI As Integer
         Dim intTenpo As Integer
 
 
@@ -492,12 +492,12 @@ Partial Public Class frmMT0520_K
                 mrsMEISAI.Clear()
                 mrsMEISAI.MaxMRows = 1
                 intTenpo = fncCheck_CInt(txtTenpo.Text)
-                i = GetMaxCD(intTenpo)
-                If i < 0 Then
+                intTOKUBAI = GetMaxCD(intTenpo)
+                If intTOKUBAI < 0 Then
                     btn12.Enabled = True
                     Exit Sub
                 Else
-                    txtTOKUBAI.Text = (i + 1).ToString
+                    txtTOKUBAI.Text = (intTOKUBAI + 1).ToString
                 End If
                 '明細表示
                 DispJanList()

@@ -47,7 +47,7 @@ Partial Public Class frmMT0520_K
     Private Sub txtSDATE_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSDate.KeyDown
 
         Const ConstPrgID As String = "txtSDATE_KeyDown"
-        Dim mstrMsgBuff As String = ""
+        Dim strMsgBuff As String = ""
         Dim lngDenCount As Integer
 
 
@@ -58,8 +58,8 @@ Partial Public Class frmMT0520_K
             Case System.Windows.Forms.Keys.Enter
 
                 If fcCheckDate(txtSDate.Text) = "" Then
-                    mstrMsgBuff = "適用日付が正しくありません。"
-                    MessageBox.Show(mstrMsgBuff, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    strMsgBuff = "適用日付が正しくありません。"
+                    MessageBox.Show(strMsgBuff, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Exit Sub
                 End If
 
@@ -134,7 +134,7 @@ Partial Public Class frmMT0520_K
     End Sub
     Private Function fncGetDenpCount() As Integer
         Const ConstPrgID As String = "fncGetDenpCount"
-        Dim mstrMsgBuff As String = ""
+        Dim strMsgBuff As String = ""
         Dim lngDenCount As Integer
 
         With gobjBAIHN
@@ -148,30 +148,30 @@ Partial Public Class frmMT0520_K
         Select Case lngDenCount
             ' Only a negative count is an error. It is shown here and turned into -1, so callers
             ' need not report it again.
-            Case Is < 0 : mstrMsgBuff = "予約番号のチェック エラー。"
+            Case Is < 0 : strMsgBuff = "予約番号のチェック エラー。"
         End Select
 
-        If mstrMsgBuff = "" Then
+        If strMsgBuff = "" Then
             fncGetDenpCount = lngDenCount
         Else
-            MessageBox.Show(mstrMsgBuff, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            MessageBox.Show(strMsgBuff, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             fncGetDenpCount = -1
         End If
     End Function
 
     Private Function fncCheck_HeddaKeyValue(Optional ByVal intNoCheck As Integer = 0) As Boolean
         Const ConstPrgID As String = "fncCheck_HeddaKeyValue"
-        Dim mstrMsgBuff As String = ""
+        Dim strMsgBuff As String = ""
         Dim i As Integer
 
         For i = 2 To 5
             If mctrlKey(i).Text = "" Then
                 Select Case i
-                    Case 2 : mstrMsgBuff = mXml画面定義.XmlTENPO & "番号の入力がありません"
-                    Case 3 : mstrMsgBuff = "予約番号の入力がありません"
-                    Case 4 : mstrMsgBuff = "予約名称の入力がありません"
+                    Case 2 : strMsgBuff = mXml画面定義.XmlTENPO & "番号の入力がありません"
+                    Case 3 : strMsgBuff = "予約番号の入力がありません"
+                    Case 4 : strMsgBuff = "予約名称の入力がありません"
                     ' With intNoCheck 5 an empty date sets no message, so it passes.
-                    Case 5 : If intNoCheck <> 5 Then mstrMsgBuff = "適用日付の入力がありません"
+                    Case 5 : If intNoCheck <> 5 Then strMsgBuff = "適用日付の入力がありません"
                 End Select
                 ' The loop stops at the first empty key, so i still points to that control for the
                 ' focus call below.
@@ -179,20 +179,20 @@ Partial Public Class frmMT0520_K
             End If
         Next i
 
-        If mstrMsgBuff <> "" Then
-            MessageBox.Show(mstrMsgBuff, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        If strMsgBuff <> "" Then
+            MessageBox.Show(strMsgBuff, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             mctrlKey(i).Focus()
             Return False
         End If
 
         If fncGetNM_MyTable(gdtbTENPO, CInt(Me.txtTenpo.Text)) = "未登録" Then
-            mstrMsgBuff = mXml画面定義.XmlTENPO & "番号の登録がありません"
+            strMsgBuff = mXml画面定義.XmlTENPO & "番号の登録がありません"
             ' i is reset to 2 because after a full loop it is 6, past the last key control.
             i = 2
         End If
 
-        If mstrMsgBuff <> "" Then
-            MessageBox.Show(mstrMsgBuff, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        If strMsgBuff <> "" Then
+            MessageBox.Show(strMsgBuff, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             mctrlKey(i).Focus()
             Return False
         End If
@@ -559,8 +559,7 @@ rbn定価.KeyDown, rbn売単価.KeyDown
         End With
     End Function
     Private Sub mrsMEISAI_LeaveCell(ByVal sender As Object, ByVal e As GrapeCity.Win.ElTabelle.MLeaveCellEventArgs) Handles mrsMEISAI.LeaveCell
-        Dim lngPosJigyoNm As Integer
-        Dim lngPosJigyoCd As Integer
+        Dim intMRow As Integer
         Dim lngCell As Integer
 
         ' While the sheet is disabled, leaving a cell is always cancelled.
@@ -569,10 +568,9 @@ rbn定価.KeyDown, rbn売単価.KeyDown
             Exit Sub
         End If
 
-        lngPosJigyoNm = mrsMEISAI.ActiveMrowIndex
-        lngPosJigyoCd = lngPosJigyoNm
+        intMRow = mrsMEISAI.ActiveMrowIndex
 
-        If lngPosJigyoCd < 0 Then
+        If intMRow < 0 Then
 
         Else
             lngCell = fncCheckSet_MrsValue(sender)
@@ -581,14 +579,13 @@ rbn定価.KeyDown, rbn売単価.KeyDown
             If lngCell <> 0 Then
                 e.Cancel = True
             End If
-            sub表示MeisaiArray(lngPosJigyoCd)
+            sub表示MeisaiArray(intMRow)
         End If
 
     End Sub
 
     Private Sub mrsMEISAI_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles mrsMEISAI.Validated
-        Dim lngPosJigyoNm As Integer
-        Dim lngPosJigyoCd As Integer
+        Dim intMRow As Integer
         Dim lngCell As Integer
 
 
@@ -596,9 +593,8 @@ rbn定価.KeyDown, rbn売単価.KeyDown
             Exit Sub
         End If
 
-        lngPosJigyoNm = mrsMEISAI.ActiveMrowIndex
-        lngPosJigyoCd = lngPosJigyoNm
-        If lngPosJigyoCd < 0 Then
+        intMRow = mrsMEISAI.ActiveMrowIndex
+        If intMRow < 0 Then
 
         Else
             lngCell = fncCheckSet_MrsValue(sender)
@@ -608,7 +604,7 @@ rbn定価.KeyDown, rbn売単価.KeyDown
                 mrsMEISAI.Focus()
                 mblnFlgMrsNG = True 	'Var を戻す必要がなくなる。
             End If
-            sub表示MeisaiArray(lngPosJigyoCd)
+            sub表示MeisaiArray(intMRow)
 
         End If
 

@@ -612,10 +612,10 @@ Partial Public Class frmMT0520_K
         Meisai_No = 0
         intBaseMRow = 0
         ' Stamps the header start date on every row, including the trailing blank row.
-        For Count As Integer = 0 To mrsMEISAI.MaxMRows - 1
+        For intMRow As Integer = 0 To mrsMEISAI.MaxMRows - 1
 
             ' Ｍeisaiの配列番号 = intMRow + 1
-            intBaseMRow = Count + 1              ' Meisai = 0 スタート
+            intBaseMRow = intMRow + 1              ' Meisai = 0 スタート
             ' 伝票[1-indexed] = 商品[0-indexed] + 1
             With gudtMeisai(intBaseMRow)
                 .intSTRDATE = fncCheck_CInt(txtSDate.Text)      ' 開始日

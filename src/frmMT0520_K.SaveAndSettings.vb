@@ -18,7 +18,7 @@ Partial Public Class frmMT0520_K
         Dim strMsg As String = ""
         Dim strWork As String = ""
         Dim blnRtn As Boolean = False
-        Dim intToka() As Integer
+        Dim intSelTenpo() As Integer
         Dim frmChild As frmH0520MT_配信
         Dim intTenpoCnt As Integer
         Dim intI As Integer
@@ -87,7 +87,7 @@ Partial Public Class frmMT0520_K
         ' The selected store codes are copied out before the dialog reference is dropped, and this
         ' array drives every write below.
         intTenpoCnt = frmChild.mlstSelTenpo.Count
-        intToka = frmChild.mlstSelTenpo.ToArray
+        intSelTenpo = frmChild.mlstSelTenpo.ToArray
         frmChild = Nothing
 
         lblMessage.Text = "配信" & mXml画面定義.XmlTENPO & "の予約売価変更データ作成中・・・"
@@ -101,7 +101,7 @@ Partial Public Class frmMT0520_K
         '-----------------------------------------------------------------------------------------------------
         '予約売価変更データの更新を行う
         '-----------------------------------------------------------------------------------------------------
-        If fncUpSertTOKUBAI(intToka) = False Then
+        If fncUpSertTOKUBAI(intSelTenpo) = False Then
             strMsg = "予約売価変更マスターの更新で失敗しました。 処理を中止します。"
             MessageBox.Show(strMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             lblMessage.Text = "" '正常に終了した時にクリア
@@ -112,7 +112,7 @@ Partial Public Class frmMT0520_K
         '-----------------------------------------------------------------------------------------------------
         '既にある予約売価変更データの削除
         '-----------------------------------------------------------------------------------------------------
-        If fncDelete対象店舗Data(intToka) = False Then
+        If fncDelete対象店舗Data(intSelTenpo) = False Then
             strMsg = "予約売価変更の更新で失敗しました。 処理を中止します。"
             MessageBox.Show(strMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             lblMessage.Text = "" '正常に終了した時にクリア
@@ -132,7 +132,7 @@ Partial Public Class frmMT0520_K
         '-----------------------------------------------------------------------------------------------------
         '予約売価変更データの追加を行う
         '-----------------------------------------------------------------------------------------------------
-        blnRtn = gobjBAIHN.FncBAIHN_Insert_Syori(intToka)
+        blnRtn = gobjBAIHN.FncBAIHN_Insert_Syori(intSelTenpo)
 
         If blnRtn = True Then
             strMsg = "予約番号:" & txtTOKUBAI.Text & " を " & _

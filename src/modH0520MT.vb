@@ -11,7 +11,7 @@ Module modH0520MT
     Public gintIni端末 As Integer                   '端末CD
     Public gstrIni端末名称 As String                '端末名称
     Public glngIni担当者 As Long                    '担当者CD
-    Public gintInt複数起動 As Integer
+    Public gintIni複数起動 As Integer
     Public gstrIniオラクル As String
 
     Public gstrIniCSV_READ_PATH As String           'インストールパス
@@ -290,7 +290,7 @@ Module modH0520MT
         gintIni端末 = gobjCommDB.Xml初期設定.Xml端末
         gstrIni端末名称 = gobjCommDB.Xml初期設定.Xml端末名称
         glngIni担当者 = gobjCommDB.Xml初期設定.Xml担当者
-        gintInt複数起動 = gobjCommDB.Xml初期設定.Xml複数起動
+        gintIni複数起動 = gobjCommDB.Xml初期設定.Xml複数起動
         gstrIniオラクル = gobjCommDB.Xml初期設定.Xmlオラクル
 
         gstrIniCSV_READ_PATH = gobjCommDB.Xml初期設定.XmlCSV_READ_PATH
