@@ -137,7 +137,7 @@ Partial Class frmMT0520_K
         Me.Label4.ForeColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.Label4.Location = New System.Drawing.Point(172, 56)
         Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(216, F担当)
+        Me.Label4.Size = New System.Drawing.Size(216, 13)
         Me.Label4.TabIndex = 35
         Me.Label4.Text = "予約番号 ゼロ は番号を自動付番します"
         Me.Label4.Visible = False
@@ -170,7 +170,7 @@ Partial Class frmMT0520_K
         Me.Label1.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.Label1.Location = New System.Drawing.Point(164, 16)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(F設定, F実行)
+        Me.Label1.Size = New System.Drawing.Size(17, 12)
         Me.Label1.TabIndex = 5
         Me.Label1.Text = "％"
         Me.Label1.TextAlign = System.Drawing.ContentAlignment.BottomLeft
@@ -254,7 +254,7 @@ Partial Class frmMT0520_K
         Me.rbn売単価.AutoSize = True
         Me.rbn売単価.Checked = True
         Me.rbn売単価.Font = New System.Drawing.Font("MS UI Gothic", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.rbn売単価.Location = New System.Drawing.Point(928, F実行)
+        Me.rbn売単価.Location = New System.Drawing.Point(928, 12)
         Me.rbn売単価.Name = "rbn売単価"
         Me.rbn売単価.Size = New System.Drawing.Size(70, 19)
         Me.rbn売単価.TabIndex = 1
@@ -394,7 +394,7 @@ Partial Class frmMT0520_K
         Me.lblSDate.Location = New System.Drawing.Point(732, 40)
         Me.lblSDate.Name = "lblSDate"
         Me.lblSDate.Size = New System.Drawing.Size(92, 22)
-        Me.lblSDate.TabIndex = F_CSV
+        Me.lblSDate.TabIndex = 11
         Me.lblSDate.Text = "適用日付:"
         Me.lblSDate.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
@@ -536,7 +536,7 @@ Partial Class frmMT0520_K
         Me.lblMyTanto.ForeColor = System.Drawing.Color.Red
         Me.lblMyTanto.Location = New System.Drawing.Point(868, 56)
         Me.lblMyTanto.Name = "lblMyTanto"
-        Me.lblMyTanto.Size = New System.Drawing.Size(80, F担当)
+        Me.lblMyTanto.Size = New System.Drawing.Size(80, 13)
         Me.lblMyTanto.TabIndex = 6
         Me.lblMyTanto.Text = "担当者　："
         '
@@ -546,7 +546,7 @@ Partial Class frmMT0520_K
         Me.lblMyTanmatu.ForeColor = System.Drawing.Color.Red
         Me.lblMyTanmatu.Location = New System.Drawing.Point(868, 40)
         Me.lblMyTanmatu.Name = "lblMyTanmatu"
-        Me.lblMyTanmatu.Size = New System.Drawing.Size(77, F担当)
+        Me.lblMyTanmatu.Size = New System.Drawing.Size(77, 13)
         Me.lblMyTanmatu.TabIndex = 5
         Me.lblMyTanmatu.Text = "端末番号："
         '
@@ -556,7 +556,7 @@ Partial Class frmMT0520_K
         Me.lblMyTenpo.ForeColor = System.Drawing.Color.Red
         Me.lblMyTenpo.Location = New System.Drawing.Point(868, 24)
         Me.lblMyTenpo.Name = "lblMyTenpo"
-        Me.lblMyTenpo.Size = New System.Drawing.Size(77, F担当)
+        Me.lblMyTenpo.Size = New System.Drawing.Size(77, 13)
         Me.lblMyTenpo.TabIndex = 4
         Me.lblMyTenpo.Text = "店舗番号："
         '
@@ -587,7 +587,7 @@ Partial Class frmMT0520_K
         Me.lblProgramID.AutoSize = True
         Me.lblProgramID.Font = New System.Drawing.Font("ＭＳ ゴシック", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.lblProgramID.ForeColor = System.Drawing.Color.DarkGreen
-        Me.lblProgramID.Location = New System.Drawing.Point(F実行, 4)
+        Me.lblProgramID.Location = New System.Drawing.Point(12, 4)
         Me.lblProgramID.Name = "lblProgramID"
         Me.lblProgramID.Size = New System.Drawing.Size(63, 15)
         Me.lblProgramID.TabIndex = 1
@@ -777,7 +777,7 @@ Partial Class frmMT0520_K
         Me.lbl09.Location = New System.Drawing.Point(676, 40)
         Me.lbl09.Name = "lbl09"
         Me.lbl09.Size = New System.Drawing.Size(78, 20)
-        Me.lbl09.TabIndex = F設定
+        Me.lbl09.TabIndex = 17
         Me.lbl09.Text = "F9"
         '
         'lbl07
@@ -839,7 +839,7 @@ Partial Class frmMT0520_K
         Me.lbl04.Location = New System.Drawing.Point(252, 40)
         Me.lbl04.Name = "lbl04"
         Me.lbl04.Size = New System.Drawing.Size(78, 20)
-        Me.lbl04.TabIndex = F担当
+        Me.lbl04.TabIndex = 13
         Me.lbl04.Text = "F4"
         '
         'lbl03
@@ -852,7 +852,7 @@ Partial Class frmMT0520_K
         Me.lbl03.Location = New System.Drawing.Point(172, 40)
         Me.lbl03.Name = "lbl03"
         Me.lbl03.Size = New System.Drawing.Size(78, 20)
-        Me.lbl03.TabIndex = F実行
+        Me.lbl03.TabIndex = 12
         Me.lbl03.Text = "F3"
         '
         'lbl02
@@ -865,7 +865,7 @@ Partial Class frmMT0520_K
         Me.lbl02.Location = New System.Drawing.Point(84, 40)
         Me.lbl02.Name = "lbl02"
         Me.lbl02.Size = New System.Drawing.Size(78, 20)
-        Me.lbl02.TabIndex = F_CSV
+        Me.lbl02.TabIndex = 11
         Me.lbl02.Text = "F2"
         Me.lbl02.Visible = False
         '

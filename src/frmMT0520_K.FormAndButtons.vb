@@ -313,10 +313,10 @@ Partial Public Class frmMT0520_K
                 Do While Not objReader.EndOfStream
                     strLine = objReader.ReadLine()
                     intCnt += 1
-                    ' Each line must be at least F設定 + F担当 characters long, or Substring throws
+                    ' Each line must be at least 30 characters long, or Substring throws
                     ' and the catch shows the message; codes read before that line stay in
                     ' glstJan.
-                    glstJan.Add(fncCheck_CLng(strLine.Substring(F設定, F担当)))
+                    glstJan.Add(fncCheck_CLng(strLine.Substring(17, 13)))
                 Loop
                 If intCnt > 0 Then
                     DispJanList()

@@ -440,9 +440,8 @@ rbn定価.KeyDown, rbn売単価.KeyDown
         Dim lng処理行 As Integer = mrsMEISAI.ActiveMrowIndex
 
         Select Case e.Name
-            ' Each notify named F_CSV (11) flips the removal check of the active row between 0 and
-            ' 1.
-            Case F_CSV
+            ' Each notify 11 flips the removal check of the active row between 0 and 1.
+            Case 11
                 If CInt(mrsMEISAI(lng処理行, "chkDelete").Value) = 0 Then
                     mrsMEISAI(lng処理行, "chkDelete").Value = 1
                     ' Sheet rows are 0-based and gudtMeisai is 1-based, so sheet row 0 is
