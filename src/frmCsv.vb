@@ -687,7 +687,7 @@ Public Class frmCsv
                                         ' GetTaxKubn must return 1 for the store and JAN, or the
                                         ' row is reported as 商品未登録. It also supplies the selling
                                         ' and cost tax types passed to AddOkFileTable.
-                                        If GetTaxKubn(Tool.TrimCInt(strFields(0), "/: ,"), Tool.TrimCLng(strFields(3), "/: ,"), intURI, intSIR) = 1 Then
+                                        If GetTaxKubn(Tool.TrimCInt(strFields(CSV.TENPO), "/: ,"), Tool.TrimCLng(strFields(CSV.JAN), "/: ,"), intURI, intSIR) = 1 Then
                                             If AddOkFileTable(strFields, intRecCnt, intURI, intSIR) = False Then
                                                 intErrCounts += 1
                                                 strLineErrList = MakeErrStr(intRecCnt, "商品ｺｰﾄﾞ重複", CSV.JAN, strFields)
@@ -823,31 +823,29 @@ Public Class frmCsv
 
         Try
             'intSTRDATE
-            intSTRDATE = Tool.TrimCInt(strFields(2), "/: ,")
+            intSTRDATE = Tool.TrimCInt(strFields(CSV.S_DATE), "/: ,")
 
-            ' Source positions are 8 → NEW_UKINS, 9 → NEW_UKIN, 11 → NEW_UKINS_K2, 12 →
-            ' NEW_UKIN_K2, 14 → NEW_DKINS and 15 → NEW_DKIN. The tax numbers are at 7, 10 and 13.
-            decUKIN = strFields(9)
-            decUKINS = strFields(8)
-            decUKIN_K2 = strFields(12)
-            decUKINS_K2 = strFields(11)
+            decUKIN = strFields(CSV.NEW_UKIN)
+            decUKINS = strFields(CSV.NEW_UKINS)
+            decUKIN_K2 = strFields(CSV.NEW_UKIN_K2)
+            decUKINS_K2 = strFields(CSV.NEW_UKINS_K2)
 
-            decDKIN = strFields(15)
-            decDKINS = strFields(14)
+            decDKIN = strFields(CSV.NEW_DKIN)
+            decDKINS = strFields(CSV.NEW_DKINS)
 
-            intTAXNO = Tool.TrimCInt(strFields(7), "/: ,")
-            intTAXNO2 = Tool.TrimCInt(strFields(10), "/: ,")
-            intTAXNO_D = Tool.TrimCInt(strFields(13), "/: ,")
+            intTAXNO = Tool.TrimCInt(strFields(CSV.TAXNO), "/: ,")
+            intTAXNO2 = Tool.TrimCInt(strFields(CSV.TAXNO2), "/: ,")
+            intTAXNO_D = Tool.TrimCInt(strFields(CSV.TAXNO_D), "/: ,")
 
             drwNew.Item("LINE") = intLine
 
-            drwNew.Item("TENPO") = Tool.TrimCInt(strFields(0), "/: ,")
-            drwNew.Item("CD") = Tool.TrimCInt(strFields(1), "/: ,")
+            drwNew.Item("TENPO") = Tool.TrimCInt(strFields(CSV.TENPO), "/: ,")
+            drwNew.Item("CD") = Tool.TrimCInt(strFields(CSV.CD), "/: ,")
             drwNew.Item("S_DATE") = intSTRDATE
-            drwNew.Item("JAN") = Tool.TrimCLng(strFields(3), "/: ,")
-            drwNew.Item("JAN_NM") = "" & strFields(4)
-            drwNew.Item("BUMON") = "" & strFields(5)
-            drwNew.Item("BUMON_NM") = "" & strFields(6)
+            drwNew.Item("JAN") = Tool.TrimCLng(strFields(CSV.JAN), "/: ,")
+            drwNew.Item("JAN_NM") = "" & strFields(CSV.JAN_NM)
+            drwNew.Item("BUMON") = "" & strFields(CSV.BUMON)
+            drwNew.Item("BUMON_NM") = "" & strFields(CSV.BUMON_NM)
 
             drwNew.Item("TAXNO") = intTAXNO
             drwNew.Item("NEW_UKIN") = decUKIN
@@ -963,51 +961,51 @@ Public Class frmCsv
         Dim intSTRDATE As Integer
         Dim strErr As String = ""
 
-        decTenpo = Tool.TrimCInt(strFields(0), "/: ,")
+        decTenpo = Tool.TrimCInt(strFields(CSV.TENPO), "/: ,")
 
         If decTenpo = 0 OrElse fncGetNM_MyTable(gdtbTENPO, decTenpo) = "未登録" Then
             Return MakeErrStr(intLine, "店舗 未登録", CSV.TENPO, strFields)
         End If
 
-        intSTRDATE = Tool.TrimCInt(strFields(2), "/: ,")
+        intSTRDATE = Tool.TrimCInt(strFields(CSV.S_DATE), "/: ,")
         ' Only the digit count is tested here; the value is then used for the tax master lookups.
         If intSTRDATE.ToString.Length <> 8 Then
             Return MakeErrStr(intLine, "値 不正", CSV.S_DATE, strFields)
         End If
 
-        decNum = Tool.TrimCInt(strFields(1), "/: ,")
+        decNum = Tool.TrimCInt(strFields(CSV.CD), "/: ,")
         If decNum > 999 Then
             Return MakeErrStr(intLine, "値 不正", CSV.CD, strFields)
         End If
 
-        intWork = Tool.TrimCInt(strFields(7), "/: ,")
+        intWork = Tool.TrimCInt(strFields(CSV.TAXNO), "/: ,")
         If gobjTaxmf.GetTaxInfo(intWork, intSTRDATE) Is Nothing Then
             Return MakeErrStr(intLine, "税ﾏｽﾀｰに無し", CSV.TAXNO, strFields)
         End If
 
-        If Not IsNumeric(Trim(strFields(9))) Then
+        If Not IsNumeric(Trim(strFields(CSV.NEW_UKIN))) Then
             Return MakeErrStr(intLine, "値 不正", CSV.NEW_UKIN, strFields)
         End If
-        If Not IsNumeric(Trim(strFields(8))) Then
+        If Not IsNumeric(Trim(strFields(CSV.NEW_UKINS))) Then
             Return MakeErrStr(intLine, "値 不正", CSV.NEW_UKINS, strFields)
         End If
 
-        If Not IsNumeric(Trim(strFields(12))) Then
+        If Not IsNumeric(Trim(strFields(CSV.NEW_UKIN_K2))) Then
             Return MakeErrStr(intLine, "値 不正", CSV.NEW_UKIN_K2, strFields)
         End If
-        If Not IsNumeric(Trim(strFields(11))) Then
+        If Not IsNumeric(Trim(strFields(CSV.NEW_UKINS_K2))) Then
             Return MakeErrStr(intLine, "値 不正", CSV.NEW_UKINS_K2, strFields)
         End If
 
         ' TAXNO2 = 0 means the second selling-price pair is unused, so both of its amounts must be
         ' 0. A non-zero tax number must exist in the tax master for the start date. The same rule
         ' applies to TAXNO_D below.
-        intWork = Tool.TrimCInt(strFields(10), "/: ,")
+        intWork = Tool.TrimCInt(strFields(CSV.TAXNO2), "/: ,")
         If intWork = 0 Then
-            If Tool.TrimCDec(strFields(12), "/: ,") <> 0 Then
+            If Tool.TrimCDec(strFields(CSV.NEW_UKIN_K2), "/: ,") <> 0 Then
                 Return MakeErrStr(intLine, "税ｺｰﾄﾞ=0 で金額有り", CSV.NEW_UKIN_K2, strFields)
             End If
-            If Tool.TrimCDec(strFields(11), "/: ,") <> 0 Then
+            If Tool.TrimCDec(strFields(CSV.NEW_UKINS_K2), "/: ,") <> 0 Then
                 Return MakeErrStr(intLine, "税ｺｰﾄﾞ=0 で金額有り", CSV.NEW_UKINS_K2, strFields)
             End If
         ElseIf gobjTaxmf.GetTaxInfo(intWork, intSTRDATE) Is Nothing Then
@@ -1015,19 +1013,19 @@ Public Class frmCsv
         End If
 
 
-        If Not IsNumeric(Trim(strFields(15))) Then
+        If Not IsNumeric(Trim(strFields(CSV.NEW_DKIN))) Then
             Return MakeErrStr(intLine, "値 不正", CSV.NEW_DKIN, strFields)
         End If
-        If Not IsNumeric(Trim(strFields(14))) Then
+        If Not IsNumeric(Trim(strFields(CSV.NEW_DKINS))) Then
             Return MakeErrStr(intLine, "値 不正", CSV.NEW_DKINS, strFields)
         End If
 
-        intWork = Tool.TrimCInt(strFields(13), "/: ,")
+        intWork = Tool.TrimCInt(strFields(CSV.TAXNO_D), "/: ,")
         If intWork = 0 Then
-            If Tool.TrimCDec(strFields(15), "/: ,") <> 0 Then
+            If Tool.TrimCDec(strFields(CSV.NEW_DKIN), "/: ,") <> 0 Then
                 Return MakeErrStr(intLine, "税ｺｰﾄﾞ=0 で金額有り", CSV.NEW_DKIN, strFields)
             End If
-            If Tool.TrimCDec(strFields(14), "/: ,") <> 0 Then
+            If Tool.TrimCDec(strFields(CSV.NEW_DKINS), "/: ,") <> 0 Then
                 Return MakeErrStr(intLine, "税ｺｰﾄﾞ=0 で金額有り", CSV.NEW_DKINS, strFields)
             End If
         ElseIf gobjTaxmf.GetTaxInfo(intWork, intSTRDATE) Is Nothing Then
@@ -1050,9 +1048,9 @@ Public Class frmCsv
         strLines(1) = strErr
         strLines(2) = gstrFieldNM(enmCsv)
         strLines(3) = strFields(enmCsv)
-        strLines(4) = strFields(0)
-        strLines(5) = strFields(1)
-        strLines(6) = strFields(3)
+        strLines(4) = strFields(CSV.TENPO)
+        strLines(5) = strFields(CSV.CD)
+        strLines(6) = strFields(CSV.JAN)
         strLines(7) = ""
 
         Return String.Join(",", strLines)
