@@ -4,8 +4,8 @@ Imports System.Xml.Serialization
 Partial Public Class frmMT0520_K
     Inherits Form
 
-    Private mblnFkeyUse(24) As Boolean
-    Private mctrlKey(5) As Control
+    Private mblnFkeyUse(C_MAX_Fkey) As Boolean
+    Private mctrlKey(C_MAX_項目) As Control
     Private mblnModeASP As Boolean = False
     Private mstrUserDir As String = ""
 
@@ -149,7 +149,7 @@ Partial Public Class frmMT0520_K
         ' When the store setting is anything other than 99999, the store is fixed to it and the
         ' store fields are locked; with 99999 the last-used store is shown and the clerk may
         ' change it.
-        If gintIni処理店舗 <> 99999 Then
+        If gintIni処理店舗 <> C_本部店舗 Then
             txtTenpo.Text = gintIni処理店舗.ToString
             txtTenpo.Enabled = False
             cboTenpo.Enabled = False
@@ -297,7 +297,7 @@ Partial Public Class frmMT0520_K
         intCnt = 0
         ' In ASP mode mstrUserDir is "\USER_DIR\USER_ID", so the file sits under a per-user folder
         ' below the startup path; otherwise it is StartupPath\Handy\HtBaihen.dat.
-        strPath = Application.StartupPath & mstrUserDir & "\Handy\HtBaihen.dat"
+        strPath = Application.StartupPath & mstrUserDir & C_DIR_HANDY & "\" & C_FILE_BAIHEN
 
         If Not File.Exists(strPath) Then
             strMsg = "取込み用のハンディーデータはありません"
@@ -536,10 +536,10 @@ Partial Public Class frmMT0520_K
 
         ' Items 2 to 5 hold the store, reservation number, sale name and apply-date field
         ' settings.
-        mXml画面定義.Xml店舗 = fncMake1Line(gudt項目Data(2))
-        mXml画面定義.Xml予約番号 = fncMake1Line(gudt項目Data(3))
-        mXml画面定義.Xml特売名称 = fncMake1Line(gudt項目Data(4))
-        mXml画面定義.Xml適用日付 = fncMake1Line(gudt項目Data(5))
+        mXml画面定義.Xml店舗 = fncMake1Line(gudt項目Data(KeyCtrl.店舗))
+        mXml画面定義.Xml予約番号 = fncMake1Line(gudt項目Data(KeyCtrl.予約番号))
+        mXml画面定義.Xml特売名称 = fncMake1Line(gudt項目Data(KeyCtrl.特売名称))
+        mXml画面定義.Xml適用日付 = fncMake1Line(gudt項目Data(KeyCtrl.適用日付))
 
         objXmlSerializer.Serialize(objFile, mXml画面定義)
         objFile.Close()
@@ -567,7 +567,7 @@ Partial Public Class frmMT0520_K
                     .pnlKey.Enabled = True
                 End If
                 ' The store fields are re-enabled only when no fixed store is set.
-                If gintIni処理店舗 = 99999 AndAlso Not .txtTenpo.Enabled Then
+                If gintIni処理店舗 = C_本部店舗 AndAlso Not .txtTenpo.Enabled Then
                     If Not .txtTenpo.Enabled Then
                         .txtTenpo.Enabled = True
                     End If

@@ -64,7 +64,7 @@ Partial Public Class frmMT0520_K
                 End If
 
                 ' Passing 5 skips the empty-date test, because the date was checked just above.
-                If fncCheck_HeddaKeyValue(5) = False Then
+                If fncCheck_HeddaKeyValue(KeyCtrl.適用日付) = False Then
                     Exit Sub
                 End If
                 ' When rows already exist, Enter only moves into the sheet and nothing is
@@ -164,14 +164,14 @@ Partial Public Class frmMT0520_K
         Dim strMsgBuff As String = ""
         Dim i As Integer
 
-        For i = 2 To 5
+        For i = KeyCtrl.店舗 To KeyCtrl.適用日付
             If mctrlKey(i).Text = "" Then
                 Select Case i
-                    Case 2 : strMsgBuff = mXml画面定義.XmlTENPO & "番号の入力がありません"
-                    Case 3 : strMsgBuff = "予約番号の入力がありません"
-                    Case 4 : strMsgBuff = "予約名称の入力がありません"
+                    Case KeyCtrl.店舗 : strMsgBuff = mXml画面定義.XmlTENPO & "番号の入力がありません"
+                    Case KeyCtrl.予約番号 : strMsgBuff = "予約番号の入力がありません"
+                    Case KeyCtrl.特売名称 : strMsgBuff = "予約名称の入力がありません"
                     ' With intNoCheck 5 an empty date sets no message, so it passes.
-                    Case 5 : If intNoCheck <> 5 Then strMsgBuff = "適用日付の入力がありません"
+                    Case KeyCtrl.適用日付 : If intNoCheck <> KeyCtrl.適用日付 Then strMsgBuff = "適用日付の入力がありません"
                 End Select
                 ' The loop stops at the first empty key, so i still points to that control for the
                 ' focus call below.
@@ -188,7 +188,7 @@ Partial Public Class frmMT0520_K
         If fncGetNM_MyTable(gdtbTENPO, CInt(Me.txtTenpo.Text)) = "未登録" Then
             strMsgBuff = mXml画面定義.XmlTENPO & "番号の登録がありません"
             ' i is reset to 2 because after a full loop it is 6, past the last key control.
-            i = 2
+            i = KeyCtrl.店舗
         End If
 
         If strMsgBuff <> "" Then
@@ -204,7 +204,7 @@ Partial Public Class frmMT0520_K
 
         Dim int順 As Integer
 
-        For int順 = 2 To 5
+        For int順 = KeyCtrl.店舗 To KeyCtrl.適用日付
             ' An item is reset only when its intInit is above 0, unless bln初期化 forces all four
             ' keys.
             If 0 < gudt項目Data(int順).intInit Or bln初期化 Then
@@ -212,16 +212,16 @@ Partial Public Class frmMT0520_K
                 ' False at the end.
                 mblnChk_Cancel = True
                 Select Case int順
-                    Case 2
+                    Case KeyCtrl.店舗
                         ' A gintIni処理店舗 of 99999 leaves the store blank instead of presetting it.
-                        If gintIni処理店舗 <> 99999 Then
+                        If gintIni処理店舗 <> C_本部店舗 Then
                             mctrlKey(int順).Text = gintIni処理店舗.ToString()
                             lblTenpoNM.Text = fncGetNM_MyTable(gdtbTENPO, gintIni処理店舗)
                         Else
                             mctrlKey(int順).Text = ""
                             lblTenpoNM.Text = ""
                         End If
-                    Case 5
+                    Case KeyCtrl.適用日付
                         ' A blank or zero strNewSet leaves the date empty. Any other number
                         ' presets today.
                         If Trim(gudt項目Data(int順).strNewSet) = "" OrElse 0 = CInt(gudt項目Data(int順).strNewSet) Then
@@ -241,7 +241,7 @@ Partial Public Class frmMT0520_K
         Dim int順 As Integer
 
         mblnChk_Cancel = True
-        For int順 = 2 To 5
+        For int順 = KeyCtrl.店舗 To KeyCtrl.適用日付
             ' Focus goes to the first key, in order 2 to 5, whose intFocus is above 0. If there is
             ' none, the sale code box (3) gets it.
             If 0 < gudt項目Data(int順).intFocus Then
@@ -250,7 +250,7 @@ Partial Public Class frmMT0520_K
                 Exit Sub
             End If
         Next int順
-        mctrlKey(3).Focus()
+        mctrlKey(KeyCtrl.予約番号).Focus()
         mblnChk_Cancel = False
     End Sub
     Private Function fcCheckDate(ByVal strValue As String) As String

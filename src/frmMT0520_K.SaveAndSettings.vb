@@ -566,8 +566,8 @@ Partial Public Class frmMT0520_K
         Dim intCNT As Integer = 0
         Dim strDstFilePath As String
 
-        strDstFilePath = System.Windows.Forms.Application.StartupPath & mstrUserDir & "\Handy\" & _
-                                  "HtBaihen.dat"
+        strDstFilePath = System.Windows.Forms.Application.StartupPath & mstrUserDir & C_DIR_HANDY & "\" & _
+                                  C_FILE_BAIHEN
 
         'ファイルの存在チェック
         If System.IO.File.Exists(strDstFilePath) = False Then
@@ -634,16 +634,16 @@ Partial Public Class frmMT0520_K
             '区分,店番,号機,汎用,ＪＡＮ
             '数量,コメント使用日付,時刻,担当者,仕入先コード
             '------------------------------------------------------------------
-            intC(0) = gudtMyIni.Xml桁数_区分
-            intC(1) = gudtMyIni.Xml桁数_店番 '6
-            intC(2) = gudtMyIni.Xml桁数_号機
-            intC(3) = gudtMyIni.Xml桁数_汎用 '3
-            intC(4) = gudtMyIni.Xml桁数_JAN '13
-            intC(5) = gudtMyIni.Xml桁数_数量
-            intC(6) = gudtMyIni.Xml桁数_日付 'YYYYMMDD　のYYYY部分を除く
-            intC(7) = gudtMyIni.Xml桁数_時刻 'HH24
-            intC(8) = gudtMyIni.Xml桁数_担当 '3
-            intC(9) = gudtMyIni.Xml桁数_仕入先 '4
+            intC(HtFldNum.区分) = gudtMyIni.Xml桁数_区分
+            intC(HtFldNum.店番) = gudtMyIni.Xml桁数_店番 '6
+            intC(HtFldNum.号機) = gudtMyIni.Xml桁数_号機
+            intC(HtFldNum.汎用) = gudtMyIni.Xml桁数_汎用 '3
+            intC(HtFldNum.商品) = gudtMyIni.Xml桁数_JAN '13
+            intC(HtFldNum.数量) = gudtMyIni.Xml桁数_数量
+            intC(HtFldNum.日付) = gudtMyIni.Xml桁数_日付 'YYYYMMDD　のYYYY部分を除く
+            intC(HtFldNum.時刻) = gudtMyIni.Xml桁数_時刻 'HH24
+            intC(HtFldNum.担当) = gudtMyIni.Xml桁数_担当 '3
+            intC(HtFldNum.仕入) = gudtMyIni.Xml桁数_仕入先 '4
 
             ' The widths come from gudtMyIni, so fncReadHandyIni must have succeeded first. Field
             ' index 4 is the JAN code.
@@ -663,7 +663,7 @@ Partial Public Class frmMT0520_K
                     ' returns -1, with codes from earlier lines left in glstJan. Otherwise 0 is
                     ' returned.
                     currentRow = parser.ReadFields()
-                    glstJan.Add(fncCheck_CLng(currentRow(4)))
+                    glstJan.Add(fncCheck_CLng(currentRow(HtFldNum.商品)))
                 Catch ex As Exception
                     intCurrentRow = -1
                     Exit While
@@ -729,10 +729,10 @@ Partial Public Class frmMT0520_K
             End With
             ' mctrlKey indices 2 to 5 match gudt項目Data indices 2 to 5, where 0 and 1 hold the
             ' title and printer.
-            mctrlKey(2) = .txtTenpo
-            mctrlKey(3) = .txtTOKUBAI
-            mctrlKey(4) = .txtTOKUBAI_NM
-            mctrlKey(5) = .txtSDate
+            mctrlKey(KeyCtrl.店舗) = .txtTenpo
+            mctrlKey(KeyCtrl.予約番号) = .txtTOKUBAI
+            mctrlKey(KeyCtrl.特売名称) = .txtTOKUBAI_NM
+            mctrlKey(KeyCtrl.適用日付) = .txtSDate
 
         End With
 
@@ -828,13 +828,13 @@ Partial Public Class frmMT0520_K
         gudt項目Data(1).strName = mXml画面定義.XmlMyPrinter
 
         strWork = Split(mXml画面定義.Xml店舗, ",")
-        Call sub各項目定義変換処理(strWork, 2)
+        Call sub各項目定義変換処理(strWork, KeyCtrl.店舗)
         strWork = Split(mXml画面定義.Xml予約番号, ",")
-        Call sub各項目定義変換処理(strWork, 3)
+        Call sub各項目定義変換処理(strWork, KeyCtrl.予約番号)
         strWork = Split(mXml画面定義.Xml特売名称, ",")
-        Call sub各項目定義変換処理(strWork, 4)
+        Call sub各項目定義変換処理(strWork, KeyCtrl.特売名称)
         strWork = Split(mXml画面定義.Xml適用日付, ",")
-        Call sub各項目定義変換処理(strWork, 5)
+        Call sub各項目定義変換処理(strWork, KeyCtrl.適用日付)
     End Sub
 
     Private Sub sub各項目定義変換処理(ByVal strData() As String, ByVal intI As Integer)
@@ -862,10 +862,10 @@ Partial Public Class frmMT0520_K
     ''' </summary>
     Private Sub sub画面項目セット処理()
         With Me
-            subSet画面項目属性(2, .lblTenpoCD, .txtTenpo, .lblTenpoNM)
-            subSet画面項目属性(3, .lbl特売CD, .txtTOKUBAI)
-            subSet画面項目属性(4, Nothing, .txtTOKUBAI_NM)
-            subSet画面項目属性(5, .lblSDate, .txtSDate)
+            subSet画面項目属性(KeyCtrl.店舗, .lblTenpoCD, .txtTenpo, .lblTenpoNM)
+            subSet画面項目属性(KeyCtrl.予約番号, .lbl特売CD, .txtTOKUBAI)
+            subSet画面項目属性(KeyCtrl.特売名称, Nothing, .txtTOKUBAI_NM)
+            subSet画面項目属性(KeyCtrl.適用日付, .lblSDate, .txtSDate)
         End With
     End Sub
 
