@@ -145,13 +145,9 @@ Public Class frmCsv
         Dim strData As String
 
         Dim intLineCount As Integer = 0 'ファイルのLine合計
-        Dim intOKCount As Integer = 0   'エラー無し
-        Dim intErrCount As Integer = 0  '伝票エラー有り
 
 
         intLineCount = 0
-        intOKCount = 0
-        intErrCount = 0
 
         'ファイルの存在確認
         If Not My.Computer.FileSystem.FileExists(strPathFile) Then
@@ -959,7 +955,6 @@ Public Class frmCsv
         Dim decNum As Decimal
         Dim intWork As Integer
         Dim intSTRDATE As Integer
-        Dim strErr As String = ""
 
         decTenpo = Tool.TrimCInt(strFields(CSV.TENPO), "/: ,")
 
@@ -1357,7 +1352,6 @@ Public Class frmCsv
         Dim intRtn As Integer = -1
         Dim dbTransaction As System.Data.OracleClient.OracleTransaction
         Dim strNm As String = ""
-        Dim sb As System.Text.StringBuilder = New System.Text.StringBuilder()
 
         gobjCommDB.pfcGetSysdate()
 

@@ -6,7 +6,6 @@ Partial Public Class frmMT0520_K
     Inherits System.Windows.Forms.Form
 
     Private Sub txtTOKUBAI_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTOKUBAI.KeyDown
-        Dim lngCsrCount As Integer = 28
         Const ConstPrgID As String = "txtTOKUBAI_KeyDown"
 
         Select Case e.KeyCode
@@ -516,14 +515,12 @@ rbn定価.KeyDown, rbn売単価.KeyDown
     Private Function fncShowMaster(ByRef sender As Object, ByVal blnDoubleClick As Boolean) As Integer
         Const ConstPrgID As String = "fncShowMaster"
 
-        Dim mintMrowIdx As Integer 'sender.Mrow
         Dim frmH As frmSYOHN_SELECT.mFrmSYOHN_SELECT
 
         With mrsMEISAI
             If .MaxMRows > 0 Then
                 ' The result stays -1 unless a product is picked in the JAN cell.
                 fncShowMaster = -1
-                mintMrowIdx = .ActiveMRowIndex
 
                 Select Case .ActiveCellKey
                     Case "JAN"

@@ -606,10 +606,8 @@ Partial Public Class frmMT0520_K
         '***在庫/原価仕入同時終了・修正***************************************************
     End Function
     Private Sub subSet_HeddaData()
-        Dim Meisai_No As Integer
         Dim intBaseMRow As Integer
 
-        Meisai_No = 0
         intBaseMRow = 0
         ' Stamps the header start date on every row, including the trailing blank row.
         For intMRow As Integer = 0 To mrsMEISAI.MaxMRows - 1

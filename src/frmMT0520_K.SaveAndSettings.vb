@@ -16,7 +16,6 @@ Partial Public Class frmMT0520_K
     ''' <remarks></remarks>
     Private Function fnc実行処理(ByVal enmMode As modH0520MT.処理Mode) As Boolean
         Dim strMsg As String = ""
-        Dim strWork As String = ""
         Dim blnRtn As Boolean = False
         Dim intSelTenpo() As Integer
         Dim frmChild As frmH0520MT_配信
@@ -272,7 +271,6 @@ Partial Public Class frmMT0520_K
         Dim decSAGAKU As Decimal
         Dim strTEITO As String
         Dim str値引率 As String
-        Dim intLASDATE As Integer
 
         '全ての新売価行にセットするので、行は変わらない
         strTEITO = IIf(rbn定価.Checked = True, "[ 定価 ] の ", "[ 売単価 ] の ")
@@ -280,7 +278,6 @@ Partial Public Class frmMT0520_K
         ' The wide form is used only in the confirmation text. The calculation below converts the
         ' raw text with CDec, which throws if it is not a number.
         str値引率 = StrConv(txt値引率.Text, VbStrConv.Wide)
-        intLASDATE = fncCheck_CInt(txtSDate.Text)
 
         If mrsMEISAI.MaxMRows <= 1 Then
             lblMessage.Text = "登録データがありません。"
